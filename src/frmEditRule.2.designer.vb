@@ -1,0 +1,53 @@
+Partial Class frmEditRule
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents vsIndexTab1 As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents C1DockingTabPage1 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents cmdCancel As C1.Win.C1Input.C1Button
+    Friend WithEvents cmdOk As C1.Win.C1Input.C1Button
+    Friend WithEvents grpDates As System.Windows.Forms.GroupBox
+    Friend WithEvents txtDateLastUsed As C1.Win.C1Input.C1TextBox
+    Friend WithEvents txtDateLastModified As C1.Win.C1Input.C1TextBox
+    Friend WithEvents txtDateCreated As C1.Win.C1Input.C1TextBox
+    Friend WithEvents lblLastUsed As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents lblLastModified As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents lblDateCreated As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents lblRuleNameDescription As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents txtTag As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkEnabled As System.Windows.Forms.CheckBox
+    Friend WithEvents grpFilterRules As System.Windows.Forms.GroupBox
+    Friend WithEvents txtFilterTo As C1.Win.C1Input.C1TextBox
+    Friend WithEvents txtFilterSenderAddress As C1.Win.C1Input.C1TextBox
+    Friend WithEvents txtFilterSender As C1.Win.C1Input.C1TextBox
+    Friend WithEvents txtFilterSubject As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkFilterTo As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFilterSenderAddress As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFilterSender As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFilterSubject As System.Windows.Forms.CheckBox
+    Friend WithEvents optFilterOnlyThose As System.Windows.Forms.RadioButton
+    Friend WithEvents optFilterAllEmails As System.Windows.Forms.RadioButton
+    Friend WithEvents grpFoldersToMonitor As System.Windows.Forms.GroupBox
+    Friend WithEvents lstFolderName As C1.Win.C1List.C1List
+    Friend WithEvents cmdMultiFolder As C1.Win.C1Input.C1Button
+    Friend WithEvents cmdSingleFolder As C1.Win.C1Input.C1Button
+    Friend WithEvents C1DockingTabPage2 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents C1DockingTabPage3 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents frameSaveOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents chkSaveOptionsPromptToSaveWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveOptionsMimicWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdRenameOptions As C1.Win.C1Input.C1Button
+    Friend WithEvents chkSaveOptionsAutomaticRenameWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents grpActions As System.Windows.Forms.GroupBox
+    Friend WithEvents cboActionsCategoryFailure As C1.Win.C1List.C1Combo
+    Friend WithEvents cmdActionsMoveToFolder As C1.Win.C1Input.C1Button
+    Friend WithEvents txtActionsMoveToFolder As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkActionsCategoryFailureWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkActionsCategorySuccessfulWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents lblCategoryFailureInstructions As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents chkActionsMoveToFolderWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents lblCategoriesSuccessfulInstructions As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboActionsCategoriesSuccessful As C1.Win.C1List.C1Combo
+    Friend WithEvents lblActionsInstructions As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents grpActionsExecuteProgram As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdActionsExecuteBuiltInFolder As C1.Win.C1Input.C1Button
+End Class

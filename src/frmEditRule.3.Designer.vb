@@ -1,0 +1,49 @@
+Partial Class frmEditRule
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdActionsExecuteCustom As C1.Win.C1Input.C1Button
+    Friend WithEvents optActionsExecuteBuiltIn As System.Windows.Forms.RadioButton
+    Friend WithEvents optActionsExecuteCustom As System.Windows.Forms.RadioButton
+    Friend WithEvents txtActionsExecuteBuiltInFolder As C1.Win.C1Input.C1TextBox
+    Friend WithEvents cboActionsExecuteBuiltInCommand As C1.Win.C1List.C1Combo
+    Friend WithEvents txtActionsExecuteCustom As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkActionsExecuteProgramWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents C1SuperLabel1 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents chkSaveOptionsSaveAttachmentsWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveOptionsSaveEmailsWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents frmAttachmentSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents optReadWriteStatusDontChange As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents txtSpecificAttachmentsExclusionList As C1.Win.C1Input.C1TextBox
+    Friend WithEvents lblLinkLocation2 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboSpecificAttachmentsLinkLocation As System.Windows.Forms.ComboBox
+    Friend WithEvents lblExclusionList As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents lblLinkLocation As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents chkSpecificAttachmentsRetainPaperclipWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSpecificAttachmentsAddURLWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSpecificAttachmentsRemoveAttachmentWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents frmEmailSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents Label3 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboSpecificEmailFormats1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblEmailFormats1 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents lblDays As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboFilterEmailAgeOverDays As System.Windows.Forms.ComboBox
+    Friend WithEvents chkFilterEmailAgeOver As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents txtFilterAttachmentSize As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkFilterAttachmentSize As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFilterFilename As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFilterFilename As C1.Win.C1Input.C1TextBox
+    Friend WithEvents chkActionsDeleteWanted As System.Windows.Forms.CheckBox
+    Friend WithEvents C1SuperLabel2 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboFilterAttachmentSize As System.Windows.Forms.ComboBox
+    Friend WithEvents C1SuperLabel3 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents cboFilterEmailAgeUnderDays As System.Windows.Forms.ComboBox
+    Friend WithEvents chkFilterEmailAgeUnder As System.Windows.Forms.CheckBox
+    Friend WithEvents C1SuperLabel4 As C1.Win.C1SuperTooltip.C1SuperLabel
+    Friend WithEvents optReadWriteStatusReadWrite As System.Windows.Forms.RadioButton
+    Friend WithEvents optReadWriteStatusReadOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents optActionsPostProcessMarkAsUnread As System.Windows.Forms.RadioButton
+    Friend WithEvents optActionsPostProcessMarkAsRead As System.Windows.Forms.RadioButton
+    Friend WithEvents lblActionsAfterProcessing As C1.Win.C1SuperTooltip.C1SuperLabel
+End Class
