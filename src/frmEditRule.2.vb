@@ -68,7 +68,7 @@ Partial Public Class frmEditRule
         End If
     End Sub
 
-    Private Sub frmEditRule_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmEditRule_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         On Error GoTo ErrorHandler
 
@@ -112,7 +112,7 @@ ErrorHandler:
         Me.Close()
     End Sub
 
-    Private Sub frmEditRule_Load(sender As Object, e As EventArgs)
+    Private Sub frmEditRule_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         On Error GoTo ErrorHandler
 

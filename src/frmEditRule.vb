@@ -21,6 +21,8 @@ Partial Public Class frmEditRule
 
     Private m_langStrings As Dictionary(Of String, String)
 
+    Private m_rule As AttachmentSavePro.AttachmentSaveProShared.CRule
+
     Private m_ruleIsNew As Boolean
 
     ''' <summary>

@@ -39,6 +39,9 @@ Public Class frmGridRules
     Private m_langStrings As Dictionary(Of String, String)
     Private m_olApp As Microsoft.Office.Interop.Outlook.Application
     Private m_rules As CRules
+    Private m_rule As CRule
+    Private m_copyAddRule As CRule
+    Private m_rdoSession As Redemption.RDOSession
 
     Private WithEvents m_frmEditRule As frmEditRule
 

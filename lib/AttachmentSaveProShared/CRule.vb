@@ -1,0 +1,557 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Globalization
+Imports System.Xml.Linq
+
+''' <summary>
+''' One save rule: which folders it watches, which mails it matches (Conditions), how it saves
+''' them (SaveOptions) and what it does afterwards (Actions). This part holds the settings, their
+''' XML form and the grid's summaries; CRule.Process.vb holds the matching and saving.
+''' A new CRule carries the defaults the rule editor expects (see each property).
+''' </summary>
+Partial Public Class CRule
+
+    ''' <summary>Read/write status given to saved attachments. Stored as its number.</summary>
+    Public Enum ReadWriteStatus
+        DONT_CHANGE = 0
+        READ_ONLY = 1
+        READ_WRITE = 2
+    End Enum
+
+    ''' <summary>What happens to the mail's read mark after processing. Stored as its number.</summary>
+    Public Enum ReadStatus
+        LEAVE_MARK_AS_READ_ALONE = 0
+        KEEP_UNREAD = 1
+    End Enum
+
+    Private m_tag As String = ""
+
+#Region "General"
+
+    ''' <summary>Id of the rule; 0, 1 and 2 are the button rules. Not copied by CopyRuleTo.</summary>
+    Public Property RuleId As Integer
+    Public Property Enabled As Boolean = True
+
+    ''' <summary>The rule's name. Never Nothing.</summary>
+    Public Property Tag As String
+        Get
+            Return m_tag
+        End Get
+        Set(value As String)
+            m_tag = If(value, "")
+        End Set
+    End Property
+
+    Public Property DateCreated As Date
+    Public Property DateModified As Date
+    ''' <summary>Date.MinValue means the rule has never run.</summary>
+    Public Property DateLastUsed As Date
+
+    ''' <summary>The folders the rule watches; an empty list on a new rule.</summary>
+    Public Property MonitoredFolderList As COutlookFolders = New COutlookFolders
+
+    ''' <summary>
+    ''' Set by CSaveItem's Rule setter; SaveEmailAndAttachments hands its work to it. Not stored.
+    ''' </summary>
+    Friend Property SaveManager As CSaveItem
+
+#End Region
+
+#Region "Conditions"
+
+    ''' <summary>True: every mail matches; False: only mails matching the chosen conditions.</summary>
+    Public Property ConditionTypeAllWanted As Boolean = True
+    Public Property ConditionTypeSubjectWanted As Boolean
+    Public Property ConditionSubjectValue As String = ""
+    Public Property ConditionTypeToWanted As Boolean
+    Public Property ConditionToValue As String = ""
+    Public Property ConditionTypeSenderAddressWanted As Boolean
+    Public Property ConditionSenderAddressValue As String = ""
+    Public Property ConditionTypeSenderNameWanted As Boolean
+    Public Property ConditionSenderNameValue As String = ""
+    Public Property ConditionTypeFilenameWanted As Boolean
+    Public Property ConditionFilenameValue As String = ""
+    Public Property ConditionTypeAttachmentSizeWanted As Boolean
+    ''' <summary>Size in KB.</summary>
+    Public Property ConditionAttachmentSizeValue As String = ""
+    ''' <summary>"Greater" or "Less".</summary>
+    Public Property ConditionAttachmentSizeQuantifierValue As String = "Greater"
+    Public Property ConditionTypeEmailAgeOverWanted As Boolean
+    ''' <summary>Days.</summary>
+    Public Property ConditionEmailAgeOverValue As String = "30"
+    Public Property ConditionTypeEmailAgeUnderWanted As Boolean
+    ''' <summary>Days.</summary>
+    Public Property ConditionEmailAgeUnderValue As String = "30"
+
+#End Region
+
+#Region "Save options"
+
+    Public Property SaveOptionsAutomaticRenameWanted As Boolean
+    ''' <summary>
+    ''' Pattern of a renamed file: %date% (received, yyyy-MM-dd), %sender%, %subject%, %filename%
+    ''' (original name without extension); the original extension is always kept.
+    ''' </summary>
+    Public Property SaveOptionsRenamePattern As String = "%date% %filename%"
+    Public Property SaveOptionsRootSaveFolder As String = ""
+    Public Property SaveOptionsMimicWanted As Boolean
+    Public Property SaveOptionsIncludeMailboxNameWanted As Boolean
+    Public Property SaveOptionsPromptForSaveLocationWanted As Boolean
+    Public Property SaveOptionsSaveEmailsWanted As Boolean
+    ''' <summary>Index in the editor's list: 0 .txt, 1 .rtf, 2 .oft, 3 .msg, 4 .docx, 5 .html.</summary>
+    Public Property SaveOptionsEmailFormat As Integer = 3
+    Public Property SaveOptionsSaveAttachmentsWanted As Boolean
+    Public Property SaveOptionsRemoveAttachmentWanted As Boolean
+    Public Property SaveOptionsAddURLWanted As Boolean
+    Public Property SaveOptionsSaveOLEAttachments As Boolean
+    ''' <summary>"Bottom" or "Top".</summary>
+    Public Property SaveOptionsLinkLocation As String = "Bottom"
+    Public Property SaveOptionsRetainPaperclipWanted As Boolean
+    Public Property SaveOptionsExclusionList As String = ""
+    Public Property SaveOptionsReadWriteStatus As ReadWriteStatus = ReadWriteStatus.DONT_CHANGE
+
+#End Region
+
+#Region "Actions"
+
+    Public Property ActionsCategorySuccessfulWanted As Boolean
+    Public Property ActionsCategoriesSuccessful As String = ""
+    Public Property ActionsCategoryFailureWanted As Boolean
+    Public Property ActionsCategoriesFailure As String = ""
+    Public Property ActionsDeleteWanted As Boolean
+    Public Property ActionsMoveToFolderWanted As Boolean
+    ''' <summary>The target's FolderPath, for instance "\\Mailbox\Archive".</summary>
+    Public Property ActionsMoveToFolderName As String = ""
+    Public Property ActionsMoveToFolderEntryId As String = ""
+    Public Property ActionsMoveToFolderStoreId As String = ""
+    Public Property ActionsExecuteProgramWanted As Boolean
+    Public Property ActionsExecuteCustomWanted As Boolean
+    Public Property ActionsExecuteCustom As String = ""
+    ''' <summary>"Copy" or "Move".</summary>
+    Public Property ActionsExecuteBuiltInCommand As String = "Copy"
+    Public Property ActionsExecuteBuiltInFolder As String = ""
+    Public Property ActionsPostProcessEmail As ReadStatus = ReadStatus.LEAVE_MARK_AS_READ_ALONE
+
+#End Region
+
+#Region "Copy"
+
+    ''' <summary>
+    ''' Copies every setting of this rule, its dates and (as new objects) its folders to target.
+    ''' The target keeps its own RuleId.
+    ''' </summary>
+    Public Sub CopyRuleTo(target As CRule)
+        If target Is Nothing Then
+            Exit Sub
+        End If
+
+        With target
+            .Enabled = Enabled
+            .Tag = Tag
+            .DateCreated = DateCreated
+            .DateModified = DateModified
+            .DateLastUsed = DateLastUsed
+
+            Dim folders As New COutlookFolders
+            If Not MonitoredFolderList Is Nothing Then
+                For i As Integer = 0 To MonitoredFolderList.Count - 1
+                    Dim source As COutlookFolder = MonitoredFolderList.Item(i)
+                    folders.Add(New COutlookFolder With {
+                        .Name = source.Name,
+                        .EntryId = source.EntryId,
+                        .StoreId = source.StoreId,
+                        .FullPathName = source.FullPathName})
+                Next
+            End If
+            .MonitoredFolderList = folders
+
+            .ConditionTypeAllWanted = ConditionTypeAllWanted
+            .ConditionTypeSubjectWanted = ConditionTypeSubjectWanted
+            .ConditionSubjectValue = ConditionSubjectValue
+            .ConditionTypeToWanted = ConditionTypeToWanted
+            .ConditionToValue = ConditionToValue
+            .ConditionTypeSenderAddressWanted = ConditionTypeSenderAddressWanted
+            .ConditionSenderAddressValue = ConditionSenderAddressValue
+            .ConditionTypeSenderNameWanted = ConditionTypeSenderNameWanted
+            .ConditionSenderNameValue = ConditionSenderNameValue
+            .ConditionTypeFilenameWanted = ConditionTypeFilenameWanted
+            .ConditionFilenameValue = ConditionFilenameValue
+            .ConditionTypeAttachmentSizeWanted = ConditionTypeAttachmentSizeWanted
+            .ConditionAttachmentSizeValue = ConditionAttachmentSizeValue
+            .ConditionAttachmentSizeQuantifierValue = ConditionAttachmentSizeQuantifierValue
+            .ConditionTypeEmailAgeOverWanted = ConditionTypeEmailAgeOverWanted
+            .ConditionEmailAgeOverValue = ConditionEmailAgeOverValue
+            .ConditionTypeEmailAgeUnderWanted = ConditionTypeEmailAgeUnderWanted
+            .ConditionEmailAgeUnderValue = ConditionEmailAgeUnderValue
+
+            .SaveOptionsAutomaticRenameWanted = SaveOptionsAutomaticRenameWanted
+            .SaveOptionsRenamePattern = SaveOptionsRenamePattern
+            .SaveOptionsRootSaveFolder = SaveOptionsRootSaveFolder
+            .SaveOptionsMimicWanted = SaveOptionsMimicWanted
+            .SaveOptionsIncludeMailboxNameWanted = SaveOptionsIncludeMailboxNameWanted
+            .SaveOptionsPromptForSaveLocationWanted = SaveOptionsPromptForSaveLocationWanted
+            .SaveOptionsSaveEmailsWanted = SaveOptionsSaveEmailsWanted
+            .SaveOptionsEmailFormat = SaveOptionsEmailFormat
+            .SaveOptionsSaveAttachmentsWanted = SaveOptionsSaveAttachmentsWanted
+            .SaveOptionsRemoveAttachmentWanted = SaveOptionsRemoveAttachmentWanted
+            .SaveOptionsAddURLWanted = SaveOptionsAddURLWanted
+            .SaveOptionsSaveOLEAttachments = SaveOptionsSaveOLEAttachments
+            .SaveOptionsLinkLocation = SaveOptionsLinkLocation
+            .SaveOptionsRetainPaperclipWanted = SaveOptionsRetainPaperclipWanted
+            .SaveOptionsExclusionList = SaveOptionsExclusionList
+            .SaveOptionsReadWriteStatus = SaveOptionsReadWriteStatus
+
+            .ActionsCategorySuccessfulWanted = ActionsCategorySuccessfulWanted
+            .ActionsCategoriesSuccessful = ActionsCategoriesSuccessful
+            .ActionsCategoryFailureWanted = ActionsCategoryFailureWanted
+            .ActionsCategoriesFailure = ActionsCategoriesFailure
+            .ActionsDeleteWanted = ActionsDeleteWanted
+            .ActionsMoveToFolderWanted = ActionsMoveToFolderWanted
+            .ActionsMoveToFolderName = ActionsMoveToFolderName
+            .ActionsMoveToFolderEntryId = ActionsMoveToFolderEntryId
+            .ActionsMoveToFolderStoreId = ActionsMoveToFolderStoreId
+            .ActionsExecuteProgramWanted = ActionsExecuteProgramWanted
+            .ActionsExecuteCustomWanted = ActionsExecuteCustomWanted
+            .ActionsExecuteCustom = ActionsExecuteCustom
+            .ActionsExecuteBuiltInCommand = ActionsExecuteBuiltInCommand
+            .ActionsExecuteBuiltInFolder = ActionsExecuteBuiltInFolder
+            .ActionsPostProcessEmail = ActionsPostProcessEmail
+        End With
+    End Sub
+
+#End Region
+
+#Region "XML"
+
+    ''' <summary>
+    ''' The rule as one &lt;rule&gt; element: a child element per property (named as the property;
+    ''' Booleans "true"/"false", enums as numbers, dates in the round-trip "o" form) and
+    ''' &lt;MonitoredFolderList&gt; with one &lt;folder Name EntryId StoreId FullPathName/&gt; per folder.
+    ''' CRules.Save writes these inside &lt;rules&gt;; CRules.Load reads them back.
+    ''' </summary>
+    Public Function AsXML() As String
+        Return ToXElement().ToString()
+    End Function
+
+    Friend Function ToXElement() As XElement
+        Dim folders As New XElement("MonitoredFolderList")
+        If Not MonitoredFolderList Is Nothing Then
+            For i As Integer = 0 To MonitoredFolderList.Count - 1
+                Dim folder As COutlookFolder = MonitoredFolderList.Item(i)
+                folders.Add(New XElement("folder",
+                    New XAttribute("Name", If(folder.Name, "")),
+                    New XAttribute("EntryId", If(folder.EntryId, "")),
+                    New XAttribute("StoreId", If(folder.StoreId, "")),
+                    New XAttribute("FullPathName", If(folder.FullPathName, ""))))
+            Next
+        End If
+
+        Return New XElement("rule",
+            Setting("RuleId", RuleId),
+            Setting("Enabled", Enabled),
+            Setting("Tag", Tag),
+            Setting("DateCreated", DateCreated),
+            Setting("DateModified", DateModified),
+            Setting("DateLastUsed", DateLastUsed),
+            folders,
+            Setting("ConditionTypeAllWanted", ConditionTypeAllWanted),
+            Setting("ConditionTypeSubjectWanted", ConditionTypeSubjectWanted),
+            Setting("ConditionSubjectValue", ConditionSubjectValue),
+            Setting("ConditionTypeToWanted", ConditionTypeToWanted),
+            Setting("ConditionToValue", ConditionToValue),
+            Setting("ConditionTypeSenderAddressWanted", ConditionTypeSenderAddressWanted),
+            Setting("ConditionSenderAddressValue", ConditionSenderAddressValue),
+            Setting("ConditionTypeSenderNameWanted", ConditionTypeSenderNameWanted),
+            Setting("ConditionSenderNameValue", ConditionSenderNameValue),
+            Setting("ConditionTypeFilenameWanted", ConditionTypeFilenameWanted),
+            Setting("ConditionFilenameValue", ConditionFilenameValue),
+            Setting("ConditionTypeAttachmentSizeWanted", ConditionTypeAttachmentSizeWanted),
+            Setting("ConditionAttachmentSizeValue", ConditionAttachmentSizeValue),
+            Setting("ConditionAttachmentSizeQuantifierValue", ConditionAttachmentSizeQuantifierValue),
+            Setting("ConditionTypeEmailAgeOverWanted", ConditionTypeEmailAgeOverWanted),
+            Setting("ConditionEmailAgeOverValue", ConditionEmailAgeOverValue),
+            Setting("ConditionTypeEmailAgeUnderWanted", ConditionTypeEmailAgeUnderWanted),
+            Setting("ConditionEmailAgeUnderValue", ConditionEmailAgeUnderValue),
+            Setting("SaveOptionsAutomaticRenameWanted", SaveOptionsAutomaticRenameWanted),
+            Setting("SaveOptionsRenamePattern", SaveOptionsRenamePattern),
+            Setting("SaveOptionsRootSaveFolder", SaveOptionsRootSaveFolder),
+            Setting("SaveOptionsMimicWanted", SaveOptionsMimicWanted),
+            Setting("SaveOptionsIncludeMailboxNameWanted", SaveOptionsIncludeMailboxNameWanted),
+            Setting("SaveOptionsPromptForSaveLocationWanted", SaveOptionsPromptForSaveLocationWanted),
+            Setting("SaveOptionsSaveEmailsWanted", SaveOptionsSaveEmailsWanted),
+            Setting("SaveOptionsEmailFormat", SaveOptionsEmailFormat),
+            Setting("SaveOptionsSaveAttachmentsWanted", SaveOptionsSaveAttachmentsWanted),
+            Setting("SaveOptionsRemoveAttachmentWanted", SaveOptionsRemoveAttachmentWanted),
+            Setting("SaveOptionsAddURLWanted", SaveOptionsAddURLWanted),
+            Setting("SaveOptionsSaveOLEAttachments", SaveOptionsSaveOLEAttachments),
+            Setting("SaveOptionsLinkLocation", SaveOptionsLinkLocation),
+            Setting("SaveOptionsRetainPaperclipWanted", SaveOptionsRetainPaperclipWanted),
+            Setting("SaveOptionsExclusionList", SaveOptionsExclusionList),
+            Setting("SaveOptionsReadWriteStatus", CInt(SaveOptionsReadWriteStatus)),
+            Setting("ActionsCategorySuccessfulWanted", ActionsCategorySuccessfulWanted),
+            Setting("ActionsCategoriesSuccessful", ActionsCategoriesSuccessful),
+            Setting("ActionsCategoryFailureWanted", ActionsCategoryFailureWanted),
+            Setting("ActionsCategoriesFailure", ActionsCategoriesFailure),
+            Setting("ActionsDeleteWanted", ActionsDeleteWanted),
+            Setting("ActionsMoveToFolderWanted", ActionsMoveToFolderWanted),
+            Setting("ActionsMoveToFolderName", ActionsMoveToFolderName),
+            Setting("ActionsMoveToFolderEntryId", ActionsMoveToFolderEntryId),
+            Setting("ActionsMoveToFolderStoreId", ActionsMoveToFolderStoreId),
+            Setting("ActionsExecuteProgramWanted", ActionsExecuteProgramWanted),
+            Setting("ActionsExecuteCustomWanted", ActionsExecuteCustomWanted),
+            Setting("ActionsExecuteCustom", ActionsExecuteCustom),
+            Setting("ActionsExecuteBuiltInCommand", ActionsExecuteBuiltInCommand),
+            Setting("ActionsExecuteBuiltInFolder", ActionsExecuteBuiltInFolder),
+            Setting("ActionsPostProcessEmail", CInt(ActionsPostProcessEmail)))
+    End Function
+
+    ''' <summary>
+    ''' Reads a rule written by ToXElement. A missing or unreadable element leaves the property at
+    ''' its default.
+    ''' </summary>
+    Friend Shared Function FromXElement(element As XElement) As CRule
+        Dim rule As New CRule
+        With rule
+            .RuleId = ReadInteger(element, "RuleId", .RuleId)
+            .Enabled = ReadBoolean(element, "Enabled", .Enabled)
+            .Tag = ReadText(element, "Tag", .Tag)
+            .DateCreated = ReadDate(element, "DateCreated", .DateCreated)
+            .DateModified = ReadDate(element, "DateModified", .DateModified)
+            .DateLastUsed = ReadDate(element, "DateLastUsed", .DateLastUsed)
+
+            Dim folders As XElement = element.Element("MonitoredFolderList")
+            If Not folders Is Nothing Then
+                For Each folder As XElement In folders.Elements("folder")
+                    .MonitoredFolderList.Add(New COutlookFolder With {
+                        .Name = AttributeText(folder, "Name"),
+                        .EntryId = AttributeText(folder, "EntryId"),
+                        .StoreId = AttributeText(folder, "StoreId"),
+                        .FullPathName = AttributeText(folder, "FullPathName")})
+                Next
+            End If
+
+            .ConditionTypeAllWanted = ReadBoolean(element, "ConditionTypeAllWanted", .ConditionTypeAllWanted)
+            .ConditionTypeSubjectWanted = ReadBoolean(element, "ConditionTypeSubjectWanted", .ConditionTypeSubjectWanted)
+            .ConditionSubjectValue = ReadText(element, "ConditionSubjectValue", .ConditionSubjectValue)
+            .ConditionTypeToWanted = ReadBoolean(element, "ConditionTypeToWanted", .ConditionTypeToWanted)
+            .ConditionToValue = ReadText(element, "ConditionToValue", .ConditionToValue)
+            .ConditionTypeSenderAddressWanted = ReadBoolean(element, "ConditionTypeSenderAddressWanted", .ConditionTypeSenderAddressWanted)
+            .ConditionSenderAddressValue = ReadText(element, "ConditionSenderAddressValue", .ConditionSenderAddressValue)
+            .ConditionTypeSenderNameWanted = ReadBoolean(element, "ConditionTypeSenderNameWanted", .ConditionTypeSenderNameWanted)
+            .ConditionSenderNameValue = ReadText(element, "ConditionSenderNameValue", .ConditionSenderNameValue)
+            .ConditionTypeFilenameWanted = ReadBoolean(element, "ConditionTypeFilenameWanted", .ConditionTypeFilenameWanted)
+            .ConditionFilenameValue = ReadText(element, "ConditionFilenameValue", .ConditionFilenameValue)
+            .ConditionTypeAttachmentSizeWanted = ReadBoolean(element, "ConditionTypeAttachmentSizeWanted", .ConditionTypeAttachmentSizeWanted)
+            .ConditionAttachmentSizeValue = ReadText(element, "ConditionAttachmentSizeValue", .ConditionAttachmentSizeValue)
+            .ConditionAttachmentSizeQuantifierValue = ReadText(element, "ConditionAttachmentSizeQuantifierValue", .ConditionAttachmentSizeQuantifierValue)
+            .ConditionTypeEmailAgeOverWanted = ReadBoolean(element, "ConditionTypeEmailAgeOverWanted", .ConditionTypeEmailAgeOverWanted)
+            .ConditionEmailAgeOverValue = ReadText(element, "ConditionEmailAgeOverValue", .ConditionEmailAgeOverValue)
+            .ConditionTypeEmailAgeUnderWanted = ReadBoolean(element, "ConditionTypeEmailAgeUnderWanted", .ConditionTypeEmailAgeUnderWanted)
+            .ConditionEmailAgeUnderValue = ReadText(element, "ConditionEmailAgeUnderValue", .ConditionEmailAgeUnderValue)
+
+            .SaveOptionsAutomaticRenameWanted = ReadBoolean(element, "SaveOptionsAutomaticRenameWanted", .SaveOptionsAutomaticRenameWanted)
+            .SaveOptionsRenamePattern = ReadText(element, "SaveOptionsRenamePattern", .SaveOptionsRenamePattern)
+            .SaveOptionsRootSaveFolder = ReadText(element, "SaveOptionsRootSaveFolder", .SaveOptionsRootSaveFolder)
+            .SaveOptionsMimicWanted = ReadBoolean(element, "SaveOptionsMimicWanted", .SaveOptionsMimicWanted)
+            .SaveOptionsIncludeMailboxNameWanted = ReadBoolean(element, "SaveOptionsIncludeMailboxNameWanted", .SaveOptionsIncludeMailboxNameWanted)
+            .SaveOptionsPromptForSaveLocationWanted = ReadBoolean(element, "SaveOptionsPromptForSaveLocationWanted", .SaveOptionsPromptForSaveLocationWanted)
+            .SaveOptionsSaveEmailsWanted = ReadBoolean(element, "SaveOptionsSaveEmailsWanted", .SaveOptionsSaveEmailsWanted)
+            .SaveOptionsEmailFormat = ReadInteger(element, "SaveOptionsEmailFormat", .SaveOptionsEmailFormat)
+            .SaveOptionsSaveAttachmentsWanted = ReadBoolean(element, "SaveOptionsSaveAttachmentsWanted", .SaveOptionsSaveAttachmentsWanted)
+            .SaveOptionsRemoveAttachmentWanted = ReadBoolean(element, "SaveOptionsRemoveAttachmentWanted", .SaveOptionsRemoveAttachmentWanted)
+            .SaveOptionsAddURLWanted = ReadBoolean(element, "SaveOptionsAddURLWanted", .SaveOptionsAddURLWanted)
+            .SaveOptionsSaveOLEAttachments = ReadBoolean(element, "SaveOptionsSaveOLEAttachments", .SaveOptionsSaveOLEAttachments)
+            .SaveOptionsLinkLocation = ReadText(element, "SaveOptionsLinkLocation", .SaveOptionsLinkLocation)
+            .SaveOptionsRetainPaperclipWanted = ReadBoolean(element, "SaveOptionsRetainPaperclipWanted", .SaveOptionsRetainPaperclipWanted)
+            .SaveOptionsExclusionList = ReadText(element, "SaveOptionsExclusionList", .SaveOptionsExclusionList)
+            .SaveOptionsReadWriteStatus = ReadInteger(element, "SaveOptionsReadWriteStatus", .SaveOptionsReadWriteStatus)
+
+            .ActionsCategorySuccessfulWanted = ReadBoolean(element, "ActionsCategorySuccessfulWanted", .ActionsCategorySuccessfulWanted)
+            .ActionsCategoriesSuccessful = ReadText(element, "ActionsCategoriesSuccessful", .ActionsCategoriesSuccessful)
+            .ActionsCategoryFailureWanted = ReadBoolean(element, "ActionsCategoryFailureWanted", .ActionsCategoryFailureWanted)
+            .ActionsCategoriesFailure = ReadText(element, "ActionsCategoriesFailure", .ActionsCategoriesFailure)
+            .ActionsDeleteWanted = ReadBoolean(element, "ActionsDeleteWanted", .ActionsDeleteWanted)
+            .ActionsMoveToFolderWanted = ReadBoolean(element, "ActionsMoveToFolderWanted", .ActionsMoveToFolderWanted)
+            .ActionsMoveToFolderName = ReadText(element, "ActionsMoveToFolderName", .ActionsMoveToFolderName)
+            .ActionsMoveToFolderEntryId = ReadText(element, "ActionsMoveToFolderEntryId", .ActionsMoveToFolderEntryId)
+            .ActionsMoveToFolderStoreId = ReadText(element, "ActionsMoveToFolderStoreId", .ActionsMoveToFolderStoreId)
+            .ActionsExecuteProgramWanted = ReadBoolean(element, "ActionsExecuteProgramWanted", .ActionsExecuteProgramWanted)
+            .ActionsExecuteCustomWanted = ReadBoolean(element, "ActionsExecuteCustomWanted", .ActionsExecuteCustomWanted)
+            .ActionsExecuteCustom = ReadText(element, "ActionsExecuteCustom", .ActionsExecuteCustom)
+            .ActionsExecuteBuiltInCommand = ReadText(element, "ActionsExecuteBuiltInCommand", .ActionsExecuteBuiltInCommand)
+            .ActionsExecuteBuiltInFolder = ReadText(element, "ActionsExecuteBuiltInFolder", .ActionsExecuteBuiltInFolder)
+            .ActionsPostProcessEmail = ReadInteger(element, "ActionsPostProcessEmail", .ActionsPostProcessEmail)
+        End With
+        Return rule
+    End Function
+
+    Private Shared Function Setting(name As String, value As Object) As XElement
+        Dim text As String
+        If TypeOf value Is Boolean Then
+            text = If(CBool(value), "true", "false")
+        ElseIf TypeOf value Is Date Then
+            text = CDate(value).ToString("o", CultureInfo.InvariantCulture)
+        ElseIf TypeOf value Is Integer Then
+            text = CInt(value).ToString(CultureInfo.InvariantCulture)
+        Else
+            text = If(CStr(value), "")
+        End If
+        Return New XElement(name, text)
+    End Function
+
+    Private Shared Function AttributeText(element As XElement, name As String) As String
+        Dim attribute As XAttribute = element.Attribute(name)
+        Return If(attribute Is Nothing, "", attribute.Value)
+    End Function
+
+    Private Shared Function ReadText(element As XElement, name As String, defaultValue As String) As String
+        Dim child As XElement = element.Element(name)
+        If child Is Nothing Then
+            Return defaultValue
+        End If
+        Return child.Value
+    End Function
+
+    Private Shared Function ReadBoolean(element As XElement, name As String, defaultValue As Boolean) As Boolean
+        Select Case ReadText(element, name, "").Trim().ToLowerInvariant()
+            Case "true", "1"
+                Return True
+            Case "false", "0"
+                Return False
+            Case Else
+                Return defaultValue
+        End Select
+    End Function
+
+    Private Shared Function ReadInteger(element As XElement, name As String, defaultValue As Integer) As Integer
+        Dim value As Integer
+        If Integer.TryParse(ReadText(element, name, ""), NumberStyles.Integer, CultureInfo.InvariantCulture, value) Then
+            Return value
+        End If
+        Return defaultValue
+    End Function
+
+    Private Shared Function ReadDate(element As XElement, name As String, defaultValue As Date) As Date
+        Dim value As Date
+        If Date.TryParse(ReadText(element, name, ""), CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind, value) Then
+            Return value
+        End If
+        Return defaultValue
+    End Function
+
+#End Region
+
+#Region "Summaries for the rules grid"
+
+    ''' <summary>The watched folders' paths (or names) joined by "; ", "(none)" without any.</summary>
+    Public Function MonitoredFolderListAsText() As String
+        Dim parts As New List(Of String)
+        If Not MonitoredFolderList Is Nothing Then
+            For i As Integer = 0 To MonitoredFolderList.Count - 1
+                Dim folder As COutlookFolder = MonitoredFolderList.Item(i)
+                If Not String.IsNullOrEmpty(folder.FullPathName) Then
+                    parts.Add(folder.FullPathName)
+                ElseIf Not String.IsNullOrEmpty(folder.Name) Then
+                    parts.Add(folder.Name)
+                End If
+            Next
+        End If
+        If parts.Count = 0 Then
+            Return "(none)"
+        End If
+        Return String.Join("; ", parts)
+    End Function
+
+    ''' <summary>
+    ''' "All e-mails", or the chosen conditions joined by "; ", for instance
+    ''' "Subject contains 'invoice'; attachment larger than 100 KB".
+    ''' </summary>
+    Public Function ConditionsAsText() As String
+        If ConditionTypeAllWanted Then
+            Return "All e-mails"
+        End If
+
+        Dim parts As New List(Of String)
+        If ConditionTypeSubjectWanted Then parts.Add("subject contains '" & ConditionSubjectValue & "'")
+        If ConditionTypeToWanted Then parts.Add("To or CC contains '" & ConditionToValue & "'")
+        If ConditionTypeSenderAddressWanted Then parts.Add("sender address contains '" & ConditionSenderAddressValue & "'")
+        If ConditionTypeSenderNameWanted Then parts.Add("sender name contains '" & ConditionSenderNameValue & "'")
+        If ConditionTypeFilenameWanted Then parts.Add("file name contains '" & ConditionFilenameValue & "'")
+        If ConditionTypeAttachmentSizeWanted Then
+            parts.Add("attachment " & If(ConditionAttachmentSizeQuantifierValue = "Less", "smaller", "larger") &
+                      " than " & ConditionAttachmentSizeValue & " KB")
+        End If
+        If ConditionTypeEmailAgeOverWanted Then parts.Add("older than " & ConditionEmailAgeOverValue & " days")
+        If ConditionTypeEmailAgeUnderWanted Then parts.Add("newer than " & ConditionEmailAgeUnderValue & " days")
+
+        If parts.Count = 0 Then
+            Return "No conditions"
+        End If
+        Return Capitalized(String.Join("; ", parts))
+    End Function
+
+    ''' <summary>
+    ''' What the rule does, joined by "; ", for instance
+    ''' "Save attachments to C:\Saved\; move to \\Mailbox\Archive"; "Nothing" when it does nothing.
+    ''' </summary>
+    Public Function ActionsAsText() As String
+        Dim parts As New List(Of String)
+        Dim saved As New List(Of String)
+        Dim formats() As String = {".txt", ".rtf", ".oft", ".msg", ".docx", ".html"}
+
+        If SaveOptionsSaveEmailsWanted Then
+            If SaveOptionsEmailFormat >= 0 AndAlso SaveOptionsEmailFormat < formats.Length Then
+                saved.Add("e-mails as " & formats(SaveOptionsEmailFormat))
+            Else
+                saved.Add("e-mails")
+            End If
+        End If
+        If SaveOptionsSaveAttachmentsWanted Then saved.Add("attachments")
+        If saved.Count > 0 Then
+            If SaveOptionsPromptForSaveLocationWanted Then
+                parts.Add("save " & String.Join(" and ", saved) & " (asking where)")
+            ElseIf SaveOptionsRootSaveFolder <> "" Then
+                parts.Add("save " & String.Join(" and ", saved) & " to " & SaveOptionsRootSaveFolder)
+            Else
+                parts.Add("save " & String.Join(" and ", saved))
+            End If
+        End If
+        If SaveOptionsRemoveAttachmentWanted Then parts.Add("remove attachments")
+        If ActionsCategorySuccessfulWanted AndAlso IsCategory(ActionsCategoriesSuccessful) Then
+            parts.Add("category '" & ActionsCategoriesSuccessful & "' when saved")
+        End If
+        If ActionsCategoryFailureWanted AndAlso IsCategory(ActionsCategoriesFailure) Then
+            parts.Add("category '" & ActionsCategoriesFailure & "' on failure")
+        End If
+        If ActionsMoveToFolderWanted Then parts.Add("move to " & ActionsMoveToFolderName)
+        If ActionsDeleteWanted Then parts.Add("delete")
+        If ActionsExecuteProgramWanted Then
+            If ActionsExecuteCustomWanted Then
+                parts.Add("run " & ActionsExecuteCustom)
+            Else
+                parts.Add(LCase(ActionsExecuteBuiltInCommand) & " files to " & ActionsExecuteBuiltInFolder)
+            End If
+        End If
+        If ActionsPostProcessEmail = ReadStatus.KEEP_UNREAD Then parts.Add("keep unread")
+
+        If parts.Count = 0 Then
+            Return "Nothing"
+        End If
+        Return Capitalized(String.Join("; ", parts))
+    End Function
+
+    Private Shared Function IsCategory(value As String) As Boolean
+        Return Not String.IsNullOrEmpty(value) AndAlso value <> "(none)"
+    End Function
+
+    Private Shared Function Capitalized(text As String) As String
+        If String.IsNullOrEmpty(text) Then
+            Return text
+        End If
+        Return Char.ToUpperInvariant(text(0)) & text.Substring(1)
+    End Function
+
+#End Region
+
+End Class

@@ -1,0 +1,111 @@
+Imports NUnit.Framework
+Imports AttachmentSaveProProp
+Imports ElnetoShared.CYSUtil
+
+''' <summary>
+''' The host's side of the page: what the program that loads UC1 hands in (Engine,
+''' OutlookApplication, OnStatusChange), counting the page's status changes.
+''' </summary>
+Public Class TestHost
+    Public Property Engine As ElnetoInterfaceEngine.IEngineAPI
+    Public Property OutlookApplication As Microsoft.Office.Interop.Outlook.Application
+    Public StatusChanges As Integer
+
+    Public Sub New(mailboxPath As String)
+        OutlookApplication = New Microsoft.Office.Interop.Outlook.Application(mailboxPath)
+        Engine = New ElnetoInterfaceEngine.CSIEngine(OutlookApplication)
+    End Sub
+
+    Public Sub OnStatusChange()
+        StatusChanges += 1
+    End Sub
+
+    ''' <summary>Shows the page in a window the way the host does: SetHost, then show.</summary>
+    Public Function ShowPage(ByRef window As Form) As UC1
+        Dim page As New UC1
+        Dim api As ElnetoInterfaceEngine.IModulePropAPI = page
+        api.SetHost(Me)
+        window = New Form
+        window.Controls.Add(page)
+        window.Show()
+        Application.DoEvents()
+        Return page
+    End Function
+End Class
+
+<TestFixture>
+Public Class PageTests
+    Private m_home As String
+    Private m_host As TestHost
+    Private m_window As Form
+
+    <SetUp>
+    Public Sub SetUp()
+        m_home = ScratchHome()
+        m_host = New TestHost(CopyOfSampleMailbox(m_home))
+        For Each key As String In {"PromptBeforeFolderSaveWanted", "ExceptionSuppressWarningsWanted", "ExceptionSuppressSuccessWanted", "SavePath"}
+            SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", key, "")
+            DeleteSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", key)
+        Next
+    End Sub
+
+    <TearDown>
+    Public Sub TearDown()
+        If m_window IsNot Nothing Then m_window.Dispose()
+    End Sub
+
+    <Test>
+    Public Sub Job1_PageOpensWithItsThreeTabsAndTheStoredOptionsClean()
+        SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "ExceptionSuppressWarningsWanted", "True")
+        Dim page As UC1 = m_host.ShowPage(m_window)
+
+        Assert.That(page.vsIndexTab1.TabPages.Count, [Is].EqualTo(3))
+        Assert.That(page.vsIndexTab1.SelectedIndex, [Is].EqualTo(0))
+        Assert.That(page.chkExceptionSuppressWarningsWanted.Checked, [Is].True)
+        Assert.That(page.chkPromptBeforeFolderSaveWanted.Checked, [Is].False)
+        Assert.That(page.Dirty, [Is].False)
+        Assert.That(m_host.StatusChanges, [Is].EqualTo(0))
+    End Sub
+
+    <Test>
+    Public Sub Job2_AChangeIsDirtyAndTellsTheHost_ApplySaves_LoadValuesReadsBack()
+        Dim page As UC1 = m_host.ShowPage(m_window)
+
+        page.chkPromptBeforeFolderSaveWanted.Checked = True
+        page.chkExceptionsSuppressSuccessPromptsWanted.Checked = True
+        Assert.That(page.Dirty, [Is].True)
+        Assert.That(m_host.StatusChanges, [Is].EqualTo(2))
+
+        page.Apply()
+        Assert.That(page.Dirty, [Is].False)
+        Assert.That(GetSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "PromptBeforeFolderSaveWanted", ""), [Is].EqualTo("True"))
+        Assert.That(GetSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "ExceptionSuppressSuccessWanted", ""), [Is].EqualTo("True"))
+        Assert.That(GetSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "ExceptionSuppressWarningsWanted", ""), [Is].EqualTo("False"))
+
+        page.chkPromptBeforeFolderSaveWanted.Checked = False
+        page.chkExceptionsSuppressSuccessPromptsWanted.Checked = False
+        page.LoadValues()
+        Assert.That(page.chkPromptBeforeFolderSaveWanted.Checked, [Is].True)
+        Assert.That(page.chkExceptionsSuppressSuccessPromptsWanted.Checked, [Is].True)
+        Assert.That(page.chkExceptionSuppressWarningsWanted.Checked, [Is].False)
+    End Sub
+
+    <Test>
+    Public Sub Job3_EnabledAndHostMessages()
+        Dim page As UC1 = m_host.ShowPage(m_window)
+        Dim api As ElnetoInterfaceEngine.IModulePropAPI = page
+
+        api.Enabled = False
+        For Each child As Control In page.Controls
+            Assert.That(child.Enabled, [Is].False, child.Name)
+        Next
+        api.Enabled = True
+        Assert.That(page.vsIndexTab1.Enabled, [Is].True)
+
+        Assert.That(api.SendPropMessage("ResetHelpText", ""), [Is].EqualTo("ok"))
+        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("yes"))
+        SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "SavePath", "/tmp/saved")
+        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("ok"))
+        Assert.That(api.SendPropMessage("SomethingElse", ""), [Is].EqualTo("ok"))
+    End Sub
+End Class
