@@ -5,25 +5,12 @@ Imports AttachmentSavePro.AttachmentSaveProShared
 ''' <summary>Job 5: the rule editor loads a rule into its tabs, and OK saves it or refuses.</summary>
 <TestFixture>
 Public Class EditorTests
-    Private m_home As String
-    Private m_host As TestHost
+    Inherits HostFixture
     Private m_results As List(Of MsgBoxResult)
-    Private m_guard As DialogAnswerer
 
     <SetUp>
-    Public Sub SetUp()
-        m_home = ScratchHome()
-        m_host = New TestHost(CopyOfSampleMailbox(m_home))
+    Public Sub ClearResults()
         m_results = New List(Of MsgBoxResult)
-        m_guard = New DialogAnswerer()
-    End Sub
-
-    <TearDown>
-    Public Sub TearDown()
-        m_guard.Dispose()
-        For Each f As Form In New ArrayList(Application.OpenForms)
-            f.Dispose()
-        Next
     End Sub
 
     Private Function OpenEditor(rule As CRule, isNew As Boolean) As frmEditRule

@@ -2,56 +2,17 @@ Imports NUnit.Framework
 Imports AttachmentSaveProProp
 Imports ElnetoShared.CYSUtil
 
-''' <summary>
-''' The host's side of the page: what the program that loads UC1 hands in (Engine,
-''' OutlookApplication, OnStatusChange), counting the page's status changes.
-''' </summary>
-Public Class TestHost
-    Public Property Engine As ElnetoInterfaceEngine.IEngineAPI
-    Public Property OutlookApplication As Microsoft.Office.Interop.Outlook.Application
-    Public StatusChanges As Integer
-
-    Public Sub New(mailboxPath As String)
-        OutlookApplication = New Microsoft.Office.Interop.Outlook.Application(mailboxPath)
-        Engine = New ElnetoInterfaceEngine.CSIEngine(OutlookApplication)
-    End Sub
-
-    Public Sub OnStatusChange()
-        StatusChanges += 1
-    End Sub
-
-    ''' <summary>Shows the page in a window the way the host does: SetHost, then show.</summary>
-    Public Function ShowPage(ByRef window As Form) As UC1
-        Dim page As New UC1
-        Dim api As ElnetoInterfaceEngine.IModulePropAPI = page
-        api.SetHost(Me)
-        window = New Form
-        window.Controls.Add(page)
-        window.Show()
-        Application.DoEvents()
-        Return page
-    End Function
-End Class
-
 <TestFixture>
 Public Class PageTests
-    Private m_home As String
-    Private m_host As TestHost
+    Inherits HostFixture
     Private m_window As Form
 
     <SetUp>
-    Public Sub SetUp()
-        m_home = ScratchHome()
-        m_host = New TestHost(CopyOfSampleMailbox(m_home))
+    Public Sub ClearSettings()
         For Each key As String In {"PromptBeforeFolderSaveWanted", "ExceptionSuppressWarningsWanted", "ExceptionSuppressSuccessWanted", "SavePath"}
             SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", key, "")
             DeleteSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", key)
         Next
-    End Sub
-
-    <TearDown>
-    Public Sub TearDown()
-        If m_window IsNot Nothing Then m_window.Dispose()
     End Sub
 
     <Test>

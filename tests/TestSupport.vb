@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Imports AttachmentSaveProProp
 
 ''' <summary>
 ''' What the tests share: a scratch HOME for every test, so settings (~/.mono/registry) and the
@@ -31,7 +32,9 @@ Public Module TestSupport
     Public Function GetPrivate(target As Object, name As String) As Object
         Dim t As Type = target.GetType()
         Do
-            Dim f As FieldInfo = t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+            ' A WithEvents field is kept under its name with a leading underscore.
+            Dim f As FieldInfo = If(t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance),
+                                    t.GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance))
             If f IsNot Nothing Then Return f.GetValue(target)
             t = t.BaseType
         Loop While t IsNot Nothing
@@ -76,10 +79,12 @@ Public Class DialogAnswerer
                 m_done.Add(f)
                 Dim message As Object = GetPrivate(f, "msgbox_text")
                 Seen.Add(f.Text & ": " & If(message, ""))
+                ' Answered after this tick returns, so a dialog that the answer opens is answered too.
                 If m_answers.Count > 0 Then
-                    m_answers.Dequeue()(f)
+                    Dim reply As Func(Of Form, Boolean) = m_answers.Dequeue()
+                    f.BeginInvoke(New Action(Sub() reply(f)))
                 Else
-                    f.Close()
+                    f.BeginInvoke(New Action(AddressOf f.Close))
                 End If
             End If
         Next
@@ -100,10 +105,7 @@ Public Class DialogAnswerer
     Public Shared Function FileName(path As String) As Func(Of Form, Boolean)
         Return Function(f)
                    For Each c As Control In f.Controls
-                       If TypeOf c Is ComboBox Then
-                           c.Text = path
-                           Exit For
-                       End If
+                       If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = path
                    Next
                    Return ClickButton(f, "Save") OrElse ClickButton(f, "Open")
                End Function
@@ -115,6 +117,62 @@ Public Class DialogAnswerer
         s_active.Remove(Me)
         For Each text As String In Seen
             Console.WriteLine("dialog: " & text)
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' The host's side of the page: what the program that loads UC1 hands in (Engine,
+''' OutlookApplication, OnStatusChange), counting the page's status changes.
+''' </summary>
+Public Class TestHost
+    Public Property Engine As ElnetoInterfaceEngine.IEngineAPI
+    Public Property OutlookApplication As Microsoft.Office.Interop.Outlook.Application
+    Public StatusChanges As Integer
+
+    Public Sub New(mailboxPath As String)
+        OutlookApplication = New Microsoft.Office.Interop.Outlook.Application(mailboxPath)
+        Engine = New ElnetoInterfaceEngine.CSIEngine(OutlookApplication)
+    End Sub
+
+    Public Sub OnStatusChange()
+        StatusChanges += 1
+    End Sub
+
+    ''' <summary>Shows the page in a window the way the host does: SetHost, then show.</summary>
+    Public Function ShowPage(ByRef window As Form) As UC1
+        Dim page As New UC1
+        Dim api As ElnetoInterfaceEngine.IModulePropAPI = page
+        api.SetHost(Me)
+        window = New Form
+        window.Controls.Add(page)
+        window.Show()
+        Application.DoEvents()
+        Return page
+    End Function
+End Class
+
+''' <summary>
+''' What the page's fixtures share: a scratch home, a host over a copy of the sample mailbox, and
+''' a guard that closes (and reports) any dialog a test did not expect.
+''' </summary>
+Public MustInherit Class HostFixture
+    Protected m_home As String
+    Protected m_host As TestHost
+    Protected m_guard As DialogAnswerer
+
+    <NUnit.Framework.SetUp>
+    Public Sub StartHost()
+        m_home = ScratchHome()
+        m_host = New TestHost(CopyOfSampleMailbox(m_home))
+        m_guard = New DialogAnswerer()
+    End Sub
+
+    <NUnit.Framework.TearDown>
+    Public Sub CloseWindows()
+        m_guard.Dispose()
+        For Each f As Form In New ArrayList(Application.OpenForms)
+            f.Dispose()
         Next
     End Sub
 End Class
