@@ -66,7 +66,13 @@ Public Class EditorTests
         editor.chkActionsCategorySuccessfulWanted.Checked = True
         editor.cboActionsCategoriesSuccessful.Text = "Saved"
         editor.optActionsPostProcessMarkAsUnread.Checked = True
-        rule.SaveOptionsRenamePattern = "%subject% %filename%"
+        Dim rename As Func(Of Form, Boolean) = Function(f)
+                                                   CType(f, frmRenameOptions).txtPattern.Text = "%subject% %filename%"
+                                                   Return DialogAnswerer.ClickButton(f, "OK")
+                                               End Function
+        Using New DialogAnswerer(rename)
+            CallPrivate(editor, "cmdRenameOptions_Click", editor, EventArgs.Empty)
+        End Using
         CallPrivate(editor, "cmdOk_Click", editor, EventArgs.Empty)
 
         Assert.That(m_results, [Is].Not.Empty.And.All.EqualTo(MsgBoxResult.Ok))
@@ -80,6 +86,7 @@ Public Class EditorTests
         Assert.That(rule.SaveOptionsReadWriteStatus, [Is].EqualTo(CRule.ReadWriteStatus.READ_ONLY))
         Assert.That(rule.ActionsCategoriesSuccessful, [Is].EqualTo("Saved"))
         Assert.That(rule.ActionsPostProcessEmail, [Is].EqualTo(CRule.ReadStatus.KEEP_UNREAD))
+        Assert.That(rule.SaveOptionsRenamePattern, [Is].EqualTo("%subject% %filename%"))
         Assert.That(rule.ConditionsAsText(), Does.Contain("invoice"))
 
         Dim again As frmEditRule = OpenEditor(rule, False)
