@@ -58,7 +58,10 @@ Public Class EditorTests
         editor.chkFilterAttachmentSize.Checked = True
         editor.cboFilterAttachmentSize.Text = "Less"
         editor.txtFilterAttachmentSize.Text = "100"
-        editor.C1TextBox1.Text = saveFolder
+        SaveSetting(ElnetoShared.CYSUtil.YSUtil_GetAppTitle(), "AttachmentSavePro", "SaveMRUFolder", saveFolder)
+        Using New DialogAnswerer("OK")
+            CallPrivate(editor, "C1Button1_Click", editor, EventArgs.Empty)
+        End Using
         editor.chkSaveOptionsAutomaticRenameWanted.Checked = True
         editor.cboSpecificEmailFormats1.SelectedIndex = 0
         editor.chkSaveOptionsSaveEmailsWanted.Checked = True
@@ -66,6 +69,15 @@ Public Class EditorTests
         editor.chkActionsCategorySuccessfulWanted.Checked = True
         editor.cboActionsCategoriesSuccessful.Text = "Saved"
         editor.optActionsPostProcessMarkAsUnread.Checked = True
+        editor.chkActionsMoveToFolderWanted.Checked = True
+        Dim archive As Func(Of Form, Boolean) = Function(f)
+                                                    Dim list As ListBox = f.Controls.Find("lstFolders", True)(0)
+                                                    list.SelectedIndex = list.Items.Count - 1
+                                                    Return DialogAnswerer.ClickButton(f, "OK")
+                                                End Function
+        Using New DialogAnswerer(archive)
+            CallPrivate(editor, "cmdActionsMoveToFolder_Click", editor, EventArgs.Empty)
+        End Using
         Dim rename As Func(Of Form, Boolean) = Function(f)
                                                    CType(f, frmRenameOptions).txtPattern.Text = "%subject% %filename%"
                                                    Return DialogAnswerer.ClickButton(f, "OK")
@@ -81,11 +93,14 @@ Public Class EditorTests
         Assert.That(rule.ConditionTypeAllWanted, [Is].False)
         Assert.That(rule.ConditionSubjectValue, [Is].EqualTo("invoice"))
         Assert.That(rule.ConditionAttachmentSizeQuantifierValue, [Is].EqualTo("Less"))
-        Assert.That(rule.SaveOptionsRootSaveFolder, [Is].EqualTo(saveFolder))
+        Assert.That(rule.SaveOptionsRootSaveFolder.Replace("\", IO.Path.DirectorySeparatorChar), [Is].EqualTo(saveFolder))
         Assert.That(rule.SaveOptionsEmailFormat, [Is].EqualTo(0))
         Assert.That(rule.SaveOptionsReadWriteStatus, [Is].EqualTo(CRule.ReadWriteStatus.READ_ONLY))
         Assert.That(rule.ActionsCategoriesSuccessful, [Is].EqualTo("Saved"))
         Assert.That(rule.ActionsPostProcessEmail, [Is].EqualTo(CRule.ReadStatus.KEEP_UNREAD))
+        Assert.That(rule.ActionsMoveToFolderWanted, [Is].True)
+        Assert.That(rule.ActionsMoveToFolderName, Does.EndWith("\Archive"))
+        Assert.That(m_host.OutlookApplication.GetNamespace("MAPI").GetFolderFromID(rule.ActionsMoveToFolderEntryId, rule.ActionsMoveToFolderStoreId).Name, [Is].EqualTo("Archive"))
         Assert.That(rule.SaveOptionsRenamePattern, [Is].EqualTo("%subject% %filename%"))
         Assert.That(rule.ConditionsAsText(), Does.Contain("invoice"))
 
