@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Globalization
+Imports System.Reflection
 Imports System.Xml.Linq
 
 ''' <summary>
@@ -137,6 +138,11 @@ Partial Public Class CRule
 
 #Region "Copy"
 
+    ''' <summary>The rule's settings: every public read/write property but the folder list.</summary>
+    Private Shared ReadOnly m_settings As PropertyInfo() =
+        Array.FindAll(GetType(CRule).GetProperties(BindingFlags.Public Or BindingFlags.Instance),
+                      Function(p) p.CanWrite AndAlso p.Name <> "MonitoredFolderList")
+
     ''' <summary>
     ''' Copies every setting of this rule, its dates and (as new objects) its folders to target.
     ''' The target keeps its own RuleId.
@@ -146,78 +152,12 @@ Partial Public Class CRule
             Exit Sub
         End If
 
-        With target
-            .Enabled = Enabled
-            .Tag = Tag
-            .DateCreated = DateCreated
-            .DateModified = DateModified
-            .DateLastUsed = DateLastUsed
-
-            Dim folders As New COutlookFolders
-            If Not MonitoredFolderList Is Nothing Then
-                For i As Integer = 0 To MonitoredFolderList.Count - 1
-                    Dim source As COutlookFolder = MonitoredFolderList.Item(i)
-                    folders.Add(New COutlookFolder With {
-                        .Name = source.Name,
-                        .EntryId = source.EntryId,
-                        .StoreId = source.StoreId,
-                        .FullPathName = source.FullPathName})
-                Next
+        For Each setting As PropertyInfo In m_settings
+            If setting.Name <> "RuleId" Then
+                setting.SetValue(target, setting.GetValue(Me))
             End If
-            .MonitoredFolderList = folders
-
-            .ConditionTypeAllWanted = ConditionTypeAllWanted
-            .ConditionTypeSubjectWanted = ConditionTypeSubjectWanted
-            .ConditionSubjectValue = ConditionSubjectValue
-            .ConditionTypeToWanted = ConditionTypeToWanted
-            .ConditionToValue = ConditionToValue
-            .ConditionTypeSenderAddressWanted = ConditionTypeSenderAddressWanted
-            .ConditionSenderAddressValue = ConditionSenderAddressValue
-            .ConditionTypeSenderNameWanted = ConditionTypeSenderNameWanted
-            .ConditionSenderNameValue = ConditionSenderNameValue
-            .ConditionTypeFilenameWanted = ConditionTypeFilenameWanted
-            .ConditionFilenameValue = ConditionFilenameValue
-            .ConditionTypeAttachmentSizeWanted = ConditionTypeAttachmentSizeWanted
-            .ConditionAttachmentSizeValue = ConditionAttachmentSizeValue
-            .ConditionAttachmentSizeQuantifierValue = ConditionAttachmentSizeQuantifierValue
-            .ConditionTypeEmailAgeOverWanted = ConditionTypeEmailAgeOverWanted
-            .ConditionEmailAgeOverValue = ConditionEmailAgeOverValue
-            .ConditionTypeEmailAgeUnderWanted = ConditionTypeEmailAgeUnderWanted
-            .ConditionEmailAgeUnderValue = ConditionEmailAgeUnderValue
-
-            .SaveOptionsAutomaticRenameWanted = SaveOptionsAutomaticRenameWanted
-            .SaveOptionsRenamePattern = SaveOptionsRenamePattern
-            .SaveOptionsRootSaveFolder = SaveOptionsRootSaveFolder
-            .SaveOptionsMimicWanted = SaveOptionsMimicWanted
-            .SaveOptionsIncludeMailboxNameWanted = SaveOptionsIncludeMailboxNameWanted
-            .SaveOptionsPromptForSaveLocationWanted = SaveOptionsPromptForSaveLocationWanted
-            .SaveOptionsSaveEmailsWanted = SaveOptionsSaveEmailsWanted
-            .SaveOptionsEmailFormat = SaveOptionsEmailFormat
-            .SaveOptionsSaveAttachmentsWanted = SaveOptionsSaveAttachmentsWanted
-            .SaveOptionsRemoveAttachmentWanted = SaveOptionsRemoveAttachmentWanted
-            .SaveOptionsAddURLWanted = SaveOptionsAddURLWanted
-            .SaveOptionsSaveOLEAttachments = SaveOptionsSaveOLEAttachments
-            .SaveOptionsLinkLocation = SaveOptionsLinkLocation
-            .SaveOptionsRetainPaperclipWanted = SaveOptionsRetainPaperclipWanted
-            .SaveOptionsExclusionList = SaveOptionsExclusionList
-            .SaveOptionsReadWriteStatus = SaveOptionsReadWriteStatus
-
-            .ActionsCategorySuccessfulWanted = ActionsCategorySuccessfulWanted
-            .ActionsCategoriesSuccessful = ActionsCategoriesSuccessful
-            .ActionsCategoryFailureWanted = ActionsCategoryFailureWanted
-            .ActionsCategoriesFailure = ActionsCategoriesFailure
-            .ActionsDeleteWanted = ActionsDeleteWanted
-            .ActionsMoveToFolderWanted = ActionsMoveToFolderWanted
-            .ActionsMoveToFolderName = ActionsMoveToFolderName
-            .ActionsMoveToFolderEntryId = ActionsMoveToFolderEntryId
-            .ActionsMoveToFolderStoreId = ActionsMoveToFolderStoreId
-            .ActionsExecuteProgramWanted = ActionsExecuteProgramWanted
-            .ActionsExecuteCustomWanted = ActionsExecuteCustomWanted
-            .ActionsExecuteCustom = ActionsExecuteCustom
-            .ActionsExecuteBuiltInCommand = ActionsExecuteBuiltInCommand
-            .ActionsExecuteBuiltInFolder = ActionsExecuteBuiltInFolder
-            .ActionsPostProcessEmail = ActionsPostProcessEmail
-        End With
+        Next
+        target.MonitoredFolderList = FromXElement(ToXElement()).MonitoredFolderList
     End Sub
 
 #End Region
@@ -235,6 +175,11 @@ Partial Public Class CRule
     End Function
 
     Friend Function ToXElement() As XElement
+        Dim element As New XElement("rule")
+        For Each setting As PropertyInfo In m_settings
+            element.Add(New XElement(setting.Name, SettingText(setting.GetValue(Me))))
+        Next
+
         Dim folders As New XElement("MonitoredFolderList")
         If Not MonitoredFolderList Is Nothing Then
             For i As Integer = 0 To MonitoredFolderList.Count - 1
@@ -246,64 +191,8 @@ Partial Public Class CRule
                     New XAttribute("FullPathName", If(folder.FullPathName, ""))))
             Next
         End If
-
-        Return New XElement("rule",
-            Setting("RuleId", RuleId),
-            Setting("Enabled", Enabled),
-            Setting("Tag", Tag),
-            Setting("DateCreated", DateCreated),
-            Setting("DateModified", DateModified),
-            Setting("DateLastUsed", DateLastUsed),
-            folders,
-            Setting("ConditionTypeAllWanted", ConditionTypeAllWanted),
-            Setting("ConditionTypeSubjectWanted", ConditionTypeSubjectWanted),
-            Setting("ConditionSubjectValue", ConditionSubjectValue),
-            Setting("ConditionTypeToWanted", ConditionTypeToWanted),
-            Setting("ConditionToValue", ConditionToValue),
-            Setting("ConditionTypeSenderAddressWanted", ConditionTypeSenderAddressWanted),
-            Setting("ConditionSenderAddressValue", ConditionSenderAddressValue),
-            Setting("ConditionTypeSenderNameWanted", ConditionTypeSenderNameWanted),
-            Setting("ConditionSenderNameValue", ConditionSenderNameValue),
-            Setting("ConditionTypeFilenameWanted", ConditionTypeFilenameWanted),
-            Setting("ConditionFilenameValue", ConditionFilenameValue),
-            Setting("ConditionTypeAttachmentSizeWanted", ConditionTypeAttachmentSizeWanted),
-            Setting("ConditionAttachmentSizeValue", ConditionAttachmentSizeValue),
-            Setting("ConditionAttachmentSizeQuantifierValue", ConditionAttachmentSizeQuantifierValue),
-            Setting("ConditionTypeEmailAgeOverWanted", ConditionTypeEmailAgeOverWanted),
-            Setting("ConditionEmailAgeOverValue", ConditionEmailAgeOverValue),
-            Setting("ConditionTypeEmailAgeUnderWanted", ConditionTypeEmailAgeUnderWanted),
-            Setting("ConditionEmailAgeUnderValue", ConditionEmailAgeUnderValue),
-            Setting("SaveOptionsAutomaticRenameWanted", SaveOptionsAutomaticRenameWanted),
-            Setting("SaveOptionsRenamePattern", SaveOptionsRenamePattern),
-            Setting("SaveOptionsRootSaveFolder", SaveOptionsRootSaveFolder),
-            Setting("SaveOptionsMimicWanted", SaveOptionsMimicWanted),
-            Setting("SaveOptionsIncludeMailboxNameWanted", SaveOptionsIncludeMailboxNameWanted),
-            Setting("SaveOptionsPromptForSaveLocationWanted", SaveOptionsPromptForSaveLocationWanted),
-            Setting("SaveOptionsSaveEmailsWanted", SaveOptionsSaveEmailsWanted),
-            Setting("SaveOptionsEmailFormat", SaveOptionsEmailFormat),
-            Setting("SaveOptionsSaveAttachmentsWanted", SaveOptionsSaveAttachmentsWanted),
-            Setting("SaveOptionsRemoveAttachmentWanted", SaveOptionsRemoveAttachmentWanted),
-            Setting("SaveOptionsAddURLWanted", SaveOptionsAddURLWanted),
-            Setting("SaveOptionsSaveOLEAttachments", SaveOptionsSaveOLEAttachments),
-            Setting("SaveOptionsLinkLocation", SaveOptionsLinkLocation),
-            Setting("SaveOptionsRetainPaperclipWanted", SaveOptionsRetainPaperclipWanted),
-            Setting("SaveOptionsExclusionList", SaveOptionsExclusionList),
-            Setting("SaveOptionsReadWriteStatus", CInt(SaveOptionsReadWriteStatus)),
-            Setting("ActionsCategorySuccessfulWanted", ActionsCategorySuccessfulWanted),
-            Setting("ActionsCategoriesSuccessful", ActionsCategoriesSuccessful),
-            Setting("ActionsCategoryFailureWanted", ActionsCategoryFailureWanted),
-            Setting("ActionsCategoriesFailure", ActionsCategoriesFailure),
-            Setting("ActionsDeleteWanted", ActionsDeleteWanted),
-            Setting("ActionsMoveToFolderWanted", ActionsMoveToFolderWanted),
-            Setting("ActionsMoveToFolderName", ActionsMoveToFolderName),
-            Setting("ActionsMoveToFolderEntryId", ActionsMoveToFolderEntryId),
-            Setting("ActionsMoveToFolderStoreId", ActionsMoveToFolderStoreId),
-            Setting("ActionsExecuteProgramWanted", ActionsExecuteProgramWanted),
-            Setting("ActionsExecuteCustomWanted", ActionsExecuteCustomWanted),
-            Setting("ActionsExecuteCustom", ActionsExecuteCustom),
-            Setting("ActionsExecuteBuiltInCommand", ActionsExecuteBuiltInCommand),
-            Setting("ActionsExecuteBuiltInFolder", ActionsExecuteBuiltInFolder),
-            Setting("ActionsPostProcessEmail", CInt(ActionsPostProcessEmail)))
+        element.Add(folders)
+        Return element
     End Function
 
     ''' <summary>
@@ -312,132 +201,66 @@ Partial Public Class CRule
     ''' </summary>
     Friend Shared Function FromXElement(element As XElement) As CRule
         Dim rule As New CRule
-        With rule
-            .RuleId = ReadInteger(element, "RuleId", .RuleId)
-            .Enabled = ReadBoolean(element, "Enabled", .Enabled)
-            .Tag = ReadText(element, "Tag", .Tag)
-            .DateCreated = ReadDate(element, "DateCreated", .DateCreated)
-            .DateModified = ReadDate(element, "DateModified", .DateModified)
-            .DateLastUsed = ReadDate(element, "DateLastUsed", .DateLastUsed)
-
-            Dim folders As XElement = element.Element("MonitoredFolderList")
-            If Not folders Is Nothing Then
-                For Each folder As XElement In folders.Elements("folder")
-                    .MonitoredFolderList.Add(New COutlookFolder With {
-                        .Name = AttributeText(folder, "Name"),
-                        .EntryId = AttributeText(folder, "EntryId"),
-                        .StoreId = AttributeText(folder, "StoreId"),
-                        .FullPathName = AttributeText(folder, "FullPathName")})
-                Next
+        For Each setting As PropertyInfo In m_settings
+            Dim child As XElement = element.Element(setting.Name)
+            If Not child Is Nothing Then
+                Dim value As Object = SettingValue(child.Value, setting.PropertyType)
+                If Not value Is Nothing Then
+                    setting.SetValue(rule, value)
+                End If
             End If
+        Next
 
-            .ConditionTypeAllWanted = ReadBoolean(element, "ConditionTypeAllWanted", .ConditionTypeAllWanted)
-            .ConditionTypeSubjectWanted = ReadBoolean(element, "ConditionTypeSubjectWanted", .ConditionTypeSubjectWanted)
-            .ConditionSubjectValue = ReadText(element, "ConditionSubjectValue", .ConditionSubjectValue)
-            .ConditionTypeToWanted = ReadBoolean(element, "ConditionTypeToWanted", .ConditionTypeToWanted)
-            .ConditionToValue = ReadText(element, "ConditionToValue", .ConditionToValue)
-            .ConditionTypeSenderAddressWanted = ReadBoolean(element, "ConditionTypeSenderAddressWanted", .ConditionTypeSenderAddressWanted)
-            .ConditionSenderAddressValue = ReadText(element, "ConditionSenderAddressValue", .ConditionSenderAddressValue)
-            .ConditionTypeSenderNameWanted = ReadBoolean(element, "ConditionTypeSenderNameWanted", .ConditionTypeSenderNameWanted)
-            .ConditionSenderNameValue = ReadText(element, "ConditionSenderNameValue", .ConditionSenderNameValue)
-            .ConditionTypeFilenameWanted = ReadBoolean(element, "ConditionTypeFilenameWanted", .ConditionTypeFilenameWanted)
-            .ConditionFilenameValue = ReadText(element, "ConditionFilenameValue", .ConditionFilenameValue)
-            .ConditionTypeAttachmentSizeWanted = ReadBoolean(element, "ConditionTypeAttachmentSizeWanted", .ConditionTypeAttachmentSizeWanted)
-            .ConditionAttachmentSizeValue = ReadText(element, "ConditionAttachmentSizeValue", .ConditionAttachmentSizeValue)
-            .ConditionAttachmentSizeQuantifierValue = ReadText(element, "ConditionAttachmentSizeQuantifierValue", .ConditionAttachmentSizeQuantifierValue)
-            .ConditionTypeEmailAgeOverWanted = ReadBoolean(element, "ConditionTypeEmailAgeOverWanted", .ConditionTypeEmailAgeOverWanted)
-            .ConditionEmailAgeOverValue = ReadText(element, "ConditionEmailAgeOverValue", .ConditionEmailAgeOverValue)
-            .ConditionTypeEmailAgeUnderWanted = ReadBoolean(element, "ConditionTypeEmailAgeUnderWanted", .ConditionTypeEmailAgeUnderWanted)
-            .ConditionEmailAgeUnderValue = ReadText(element, "ConditionEmailAgeUnderValue", .ConditionEmailAgeUnderValue)
-
-            .SaveOptionsAutomaticRenameWanted = ReadBoolean(element, "SaveOptionsAutomaticRenameWanted", .SaveOptionsAutomaticRenameWanted)
-            .SaveOptionsRenamePattern = ReadText(element, "SaveOptionsRenamePattern", .SaveOptionsRenamePattern)
-            .SaveOptionsRootSaveFolder = ReadText(element, "SaveOptionsRootSaveFolder", .SaveOptionsRootSaveFolder)
-            .SaveOptionsMimicWanted = ReadBoolean(element, "SaveOptionsMimicWanted", .SaveOptionsMimicWanted)
-            .SaveOptionsIncludeMailboxNameWanted = ReadBoolean(element, "SaveOptionsIncludeMailboxNameWanted", .SaveOptionsIncludeMailboxNameWanted)
-            .SaveOptionsPromptForSaveLocationWanted = ReadBoolean(element, "SaveOptionsPromptForSaveLocationWanted", .SaveOptionsPromptForSaveLocationWanted)
-            .SaveOptionsSaveEmailsWanted = ReadBoolean(element, "SaveOptionsSaveEmailsWanted", .SaveOptionsSaveEmailsWanted)
-            .SaveOptionsEmailFormat = ReadInteger(element, "SaveOptionsEmailFormat", .SaveOptionsEmailFormat)
-            .SaveOptionsSaveAttachmentsWanted = ReadBoolean(element, "SaveOptionsSaveAttachmentsWanted", .SaveOptionsSaveAttachmentsWanted)
-            .SaveOptionsRemoveAttachmentWanted = ReadBoolean(element, "SaveOptionsRemoveAttachmentWanted", .SaveOptionsRemoveAttachmentWanted)
-            .SaveOptionsAddURLWanted = ReadBoolean(element, "SaveOptionsAddURLWanted", .SaveOptionsAddURLWanted)
-            .SaveOptionsSaveOLEAttachments = ReadBoolean(element, "SaveOptionsSaveOLEAttachments", .SaveOptionsSaveOLEAttachments)
-            .SaveOptionsLinkLocation = ReadText(element, "SaveOptionsLinkLocation", .SaveOptionsLinkLocation)
-            .SaveOptionsRetainPaperclipWanted = ReadBoolean(element, "SaveOptionsRetainPaperclipWanted", .SaveOptionsRetainPaperclipWanted)
-            .SaveOptionsExclusionList = ReadText(element, "SaveOptionsExclusionList", .SaveOptionsExclusionList)
-            .SaveOptionsReadWriteStatus = ReadInteger(element, "SaveOptionsReadWriteStatus", .SaveOptionsReadWriteStatus)
-
-            .ActionsCategorySuccessfulWanted = ReadBoolean(element, "ActionsCategorySuccessfulWanted", .ActionsCategorySuccessfulWanted)
-            .ActionsCategoriesSuccessful = ReadText(element, "ActionsCategoriesSuccessful", .ActionsCategoriesSuccessful)
-            .ActionsCategoryFailureWanted = ReadBoolean(element, "ActionsCategoryFailureWanted", .ActionsCategoryFailureWanted)
-            .ActionsCategoriesFailure = ReadText(element, "ActionsCategoriesFailure", .ActionsCategoriesFailure)
-            .ActionsDeleteWanted = ReadBoolean(element, "ActionsDeleteWanted", .ActionsDeleteWanted)
-            .ActionsMoveToFolderWanted = ReadBoolean(element, "ActionsMoveToFolderWanted", .ActionsMoveToFolderWanted)
-            .ActionsMoveToFolderName = ReadText(element, "ActionsMoveToFolderName", .ActionsMoveToFolderName)
-            .ActionsMoveToFolderEntryId = ReadText(element, "ActionsMoveToFolderEntryId", .ActionsMoveToFolderEntryId)
-            .ActionsMoveToFolderStoreId = ReadText(element, "ActionsMoveToFolderStoreId", .ActionsMoveToFolderStoreId)
-            .ActionsExecuteProgramWanted = ReadBoolean(element, "ActionsExecuteProgramWanted", .ActionsExecuteProgramWanted)
-            .ActionsExecuteCustomWanted = ReadBoolean(element, "ActionsExecuteCustomWanted", .ActionsExecuteCustomWanted)
-            .ActionsExecuteCustom = ReadText(element, "ActionsExecuteCustom", .ActionsExecuteCustom)
-            .ActionsExecuteBuiltInCommand = ReadText(element, "ActionsExecuteBuiltInCommand", .ActionsExecuteBuiltInCommand)
-            .ActionsExecuteBuiltInFolder = ReadText(element, "ActionsExecuteBuiltInFolder", .ActionsExecuteBuiltInFolder)
-            .ActionsPostProcessEmail = ReadInteger(element, "ActionsPostProcessEmail", .ActionsPostProcessEmail)
-        End With
+        Dim folders As XElement = element.Element("MonitoredFolderList")
+        If Not folders Is Nothing Then
+            For Each folder As XElement In folders.Elements("folder")
+                rule.MonitoredFolderList.Add(New COutlookFolder With {
+                    .Name = AttributeText(folder, "Name"),
+                    .EntryId = AttributeText(folder, "EntryId"),
+                    .StoreId = AttributeText(folder, "StoreId"),
+                    .FullPathName = AttributeText(folder, "FullPathName")})
+            Next
+        End If
         Return rule
     End Function
 
-    Private Shared Function Setting(name As String, value As Object) As XElement
-        Dim text As String
+    Private Shared Function SettingText(value As Object) As String
         If TypeOf value Is Boolean Then
-            text = If(CBool(value), "true", "false")
+            Return If(CBool(value), "true", "false")
         ElseIf TypeOf value Is Date Then
-            text = CDate(value).ToString("o", CultureInfo.InvariantCulture)
-        ElseIf TypeOf value Is Integer Then
-            text = CInt(value).ToString(CultureInfo.InvariantCulture)
-        Else
-            text = If(CStr(value), "")
+            Return CDate(value).ToString("o", CultureInfo.InvariantCulture)
+        ElseIf TypeOf value Is Integer OrElse TypeOf value Is [Enum] Then
+            Return Convert.ToInt32(value).ToString(CultureInfo.InvariantCulture)
         End If
-        Return New XElement(name, text)
+        Return If(CStr(value), "")
+    End Function
+
+    ''' <summary>The stored text as a value of the property's type; Nothing when it can't be read.</summary>
+    Private Shared Function SettingValue(text As String, type As Type) As Object
+        Dim number As Integer
+        Dim day As Date
+        If type Is GetType(String) Then
+            Return text
+        ElseIf type Is GetType(Boolean) Then
+            Select Case text.Trim().ToLowerInvariant()
+                Case "true", "1"
+                    Return True
+                Case "false", "0"
+                    Return False
+            End Select
+        ElseIf type Is GetType(Date) Then
+            If Date.TryParse(text, CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind, day) Then
+                Return day
+            End If
+        ElseIf Integer.TryParse(text, NumberStyles.Integer, CultureInfo.InvariantCulture, number) Then
+            Return If(type.IsEnum, [Enum].ToObject(type, number), number)
+        End If
+        Return Nothing
     End Function
 
     Private Shared Function AttributeText(element As XElement, name As String) As String
         Dim attribute As XAttribute = element.Attribute(name)
         Return If(attribute Is Nothing, "", attribute.Value)
-    End Function
-
-    Private Shared Function ReadText(element As XElement, name As String, defaultValue As String) As String
-        Dim child As XElement = element.Element(name)
-        If child Is Nothing Then
-            Return defaultValue
-        End If
-        Return child.Value
-    End Function
-
-    Private Shared Function ReadBoolean(element As XElement, name As String, defaultValue As Boolean) As Boolean
-        Select Case ReadText(element, name, "").Trim().ToLowerInvariant()
-            Case "true", "1"
-                Return True
-            Case "false", "0"
-                Return False
-            Case Else
-                Return defaultValue
-        End Select
-    End Function
-
-    Private Shared Function ReadInteger(element As XElement, name As String, defaultValue As Integer) As Integer
-        Dim value As Integer
-        If Integer.TryParse(ReadText(element, name, ""), NumberStyles.Integer, CultureInfo.InvariantCulture, value) Then
-            Return value
-        End If
-        Return defaultValue
-    End Function
-
-    Private Shared Function ReadDate(element As XElement, name As String, defaultValue As Date) As Date
-        Dim value As Date
-        If Date.TryParse(ReadText(element, name, ""), CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind, value) Then
-            Return value
-        End If
-        Return defaultValue
     End Function
 
 #End Region
