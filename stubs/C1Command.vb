@@ -17,16 +17,12 @@ Namespace C1.Win.C1Command
     End Enum
 
     ''' <summary>
-    ''' A TabControl. A SelectedIndex set while the designer initializes, or before there are pages,
-    ''' is remembered and applied at EndInit (or at the next layout with pages), brought into the range
-    ''' of the pages there are: the designers set indexes past the last page.
+    ''' A TabControl. A SelectedIndex is brought into the range of the pages there are: the designers
+    ''' set indexes past the last page.
     ''' </summary>
     Public Class C1DockingTab
         Inherits TabControl
         Implements ISupportInitialize
-
-        Private m_initializing As Boolean
-        Private m_pendingIndex As Integer?
 
         ''' <summary>Space between the tabs. Kept only.</summary>
         Public Property TabsSpacing As Integer
@@ -51,8 +47,7 @@ Namespace C1.Win.C1Command
                 Return MyBase.SelectedIndex
             End Get
             Set(value As Integer)
-                m_pendingIndex = value
-                ApplyPendingIndex()
+                MyBase.SelectedIndex = Math.Max(0, Math.Min(value, TabCount - 1))
             End Set
         End Property
 
@@ -63,25 +58,11 @@ Namespace C1.Win.C1Command
         Public Sub ScrollToSelectedTab()
         End Sub
 
+        ''' <summary>The designers bracket their settings with BeginInit/EndInit; nothing waits for it.</summary>
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-            m_initializing = True
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-            m_initializing = False
-            ApplyPendingIndex()
-        End Sub
-
-        Protected Overrides Sub OnLayout(e As LayoutEventArgs)
-            MyBase.OnLayout(e)
-            ApplyPendingIndex()
-        End Sub
-
-        Private Sub ApplyPendingIndex()
-            If m_initializing OrElse Not m_pendingIndex.HasValue OrElse TabCount = 0 Then Exit Sub
-            Dim index As Integer = Math.Max(0, Math.Min(m_pendingIndex.Value, TabCount - 1))
-            m_pendingIndex = Nothing
-            MyBase.SelectedIndex = index
         End Sub
     End Class
 

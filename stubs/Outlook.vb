@@ -27,7 +27,6 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Enum OlObjectClass
         olNamespace = 1
         olFolder = 2
-        olAttachment = 5
         olMail = 43
     End Enum
 
@@ -69,7 +68,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
         ''' <summary>Opens the given mailbox file.</summary>
         Public Sub New(mailboxPath As String)
-            m_namespace = New [NameSpace](Me, New MailboxFile(mailboxPath))
+            m_namespace = New [NameSpace](New MailboxFile(mailboxPath))
         End Sub
 
         Friend Shared Function DefaultMailboxPath() As String
@@ -82,12 +81,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Function GetNamespace(type As String) As [NameSpace]
             Return m_namespace
         End Function
-
-        Public ReadOnly Property Session As [NameSpace]
-            Get
-                Return m_namespace
-            End Get
-        End Property
 
         Public ReadOnly Property Version As String
             Get
@@ -110,19 +103,11 @@ Namespace Microsoft.Office.Interop.Outlook
     ''' </summary>
     Public Class [NameSpace]
 
-        Private m_app As Application
         Friend ReadOnly Store As MailboxFile
 
-        Friend Sub New(app As Application, store As MailboxFile)
-            m_app = app
+        Friend Sub New(store As MailboxFile)
             Me.Store = store
         End Sub
-
-        Public ReadOnly Property Application As Application
-            Get
-                Return m_app
-            End Get
-        End Property
 
         Public ReadOnly Property [Class] As OlObjectClass
             Get

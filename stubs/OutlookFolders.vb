@@ -98,9 +98,6 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        Public Overrides Function ToString() As String
-            Return FolderPath
-        End Function
     End Class
 
     ''' <summary>The subfolders of a folder (or the store folders of the namespace).</summary>
@@ -130,12 +127,6 @@ Namespace Microsoft.Office.Interop.Outlook
             Return result
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return List().Count
-            End Get
-        End Property
-
         ''' <summary>1-based index or a folder name.</summary>
         Default Public ReadOnly Property Item(index As Object) As MAPIFolder
             Get
@@ -159,7 +150,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
     ''' <summary>
     ''' The mails of a folder as they were when MAPIFolder.Items was read, with a cursor for
-    ''' GetFirst/GetNext/GetLast/GetPrevious (Nothing past either end).
+    ''' GetLast/GetPrevious (Nothing past either end).
     ''' </summary>
     Public Class Items
         Implements IEnumerable
@@ -197,14 +188,6 @@ Namespace Microsoft.Office.Interop.Outlook
             End If
             m_cursor = i
             Return m_items(i)
-        End Function
-
-        Public Function GetFirst() As Object
-            Return At(0)
-        End Function
-
-        Public Function GetNext() As Object
-            Return At(m_cursor + 1)
         End Function
 
         Public Function GetLast() As Object

@@ -56,13 +56,10 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        Public Property Subject As String
+        Public ReadOnly Property Subject As String
             Get
                 Return GetText("subject")
             End Get
-            Set(value As String)
-                SetText("subject", value)
-            End Set
         End Property
 
         Public ReadOnly Property SenderName As String
@@ -77,22 +74,16 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        Public Property [To] As String
+        Public ReadOnly Property [To] As String
             Get
                 Return GetText("to")
             End Get
-            Set(value As String)
-                SetText("to", value)
-            End Set
         End Property
 
-        Public Property CC As String
+        Public ReadOnly Property CC As String
             Get
                 Return GetText("cc")
             End Get
-            Set(value As String)
-                SetText("cc", value)
-            End Set
         End Property
 
         ''' <summary>From &lt;receivedTime&gt;: an ISO date-time, or daysAgo="N" time="hh:mm" (N days before today).</summary>
@@ -300,10 +291,6 @@ Namespace Microsoft.Office.Interop.Outlook
             sb.Append("</body></html>" & vbCrLf)
             Return sb.ToString()
         End Function
-
-        Public Overrides Function ToString() As String
-            Return Subject
-        End Function
     End Class
 
     ''' <summary>The attachments of a mail (changes are kept by the mail's Save).</summary>
@@ -319,16 +306,10 @@ Namespace Microsoft.Office.Interop.Outlook
         Private Function List() As List(Of Attachment)
             Dim result As New List(Of Attachment)
             For Each a As XElement In m_mail.Element.Elements("attachment")
-                result.Add(New Attachment(m_mail, a))
+                result.Add(New Attachment(a))
             Next
             Return result
         End Function
-
-        Public ReadOnly Property Parent As Object
-            Get
-                Return m_mail
-            End Get
-        End Property
 
         Public ReadOnly Property Count As Integer
             Get
@@ -345,36 +326,19 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        ''' <summary>
-        ''' Attaches a file (its bytes are read now), or a MailItem as an embedded item.
-        ''' </summary>
-        Public Function Add(source As Object, Optional type As Object = Nothing, Optional position As Object = Nothing, Optional displayName As Object = Nothing) As Attachment
-            Dim fileName As String
-            Dim content As Byte()
+        ''' <summary>Attaches a file (its bytes are read now).</summary>
+        Public Function Add(source As Object, Optional type As Object = Nothing) As Attachment
             Dim attachType As OlAttachmentType = OlAttachmentType.olByValue
-            If TypeOf source Is MailItem Then
-                Dim embedded As MailItem = DirectCast(source, MailItem)
-                fileName = embedded.Subject & ".msg"
-                content = Encoding.UTF8.GetBytes(embedded.Element.ToString())
-                attachType = OlAttachmentType.olEmbeddeditem
-            Else
-                Dim sourcePath As String = CStr(source)
-                fileName = Path.GetFileName(sourcePath)
-                content = File.ReadAllBytes(sourcePath)
-            End If
             If type IsNot Nothing AndAlso Not TypeOf type Is System.Reflection.Missing Then attachType = CType(CInt(type), OlAttachmentType)
 
-            Dim e As New XElement("attachment", New XAttribute("fileName", fileName), New XAttribute("type", CInt(attachType)), Convert.ToBase64String(content))
-            If displayName IsNot Nothing AndAlso Not TypeOf displayName Is System.Reflection.Missing AndAlso CStr(displayName) <> "" Then
-                e.SetAttributeValue("displayName", CStr(displayName))
-            End If
+            Dim e As New XElement("attachment", New XAttribute("fileName", Path.GetFileName(CStr(source))), New XAttribute("type", CInt(attachType)), Convert.ToBase64String(File.ReadAllBytes(CStr(source))))
             Dim existing As List(Of Attachment) = List()
             If existing.Count = 0 Then
                 m_mail.Element.Add(e)
             Else
                 existing(existing.Count - 1).Element.AddAfterSelf(e)
             End If
-            Return New Attachment(m_mail, e)
+            Return New Attachment(e)
         End Function
 
         ''' <summary>Removes the attachment at that 1-based index.</summary>
@@ -390,11 +354,9 @@ Namespace Microsoft.Office.Interop.Outlook
     ''' <summary>An attachment of a mail.</summary>
     Public Class Attachment
 
-        Private m_mail As MailItem
         Private m_el As XElement
 
-        Friend Sub New(mail As MailItem, element As XElement)
-            m_mail = mail
+        Friend Sub New(element As XElement)
             m_el = element
         End Sub
 
@@ -422,26 +384,10 @@ Namespace Microsoft.Office.Interop.Outlook
             Return result
         End Function
 
-        Public ReadOnly Property [Class] As OlObjectClass
-            Get
-                Return OlObjectClass.olAttachment
-            End Get
-        End Property
-
         Public ReadOnly Property FileName As String
             Get
                 Return CStr(m_el.Attribute("fileName"))
             End Get
-        End Property
-
-        Public Property DisplayName As String
-            Get
-                Dim d As String = CStr(m_el.Attribute("displayName"))
-                Return If(String.IsNullOrEmpty(d), FileName, d)
-            End Get
-            Set(value As String)
-                m_el.SetAttributeValue("displayName", value)
-            End Set
         End Property
 
         ''' <summary>The size in bytes.</summary>
@@ -459,25 +405,6 @@ Namespace Microsoft.Office.Interop.Outlook
             End Get
         End Property
 
-        ''' <summary>1-based position in the mail's attachments.</summary>
-        Public ReadOnly Property Index As Integer
-            Get
-                If m_el.Parent Is Nothing Then Return 0
-                Dim i As Integer = 0
-                For Each a As XElement In m_el.Parent.Elements("attachment")
-                    i += 1
-                    If a Is m_el Then Return i
-                Next
-                Return 0
-            End Get
-        End Property
-
-        Public ReadOnly Property Parent As Object
-            Get
-                Return m_mail
-            End Get
-        End Property
-
         Public Sub SaveAsFile(path As String)
             File.WriteAllBytes(path, Content())
         End Sub
@@ -486,10 +413,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Sub Delete()
             If m_el.Parent IsNot Nothing Then m_el.Remove()
         End Sub
-
-        Public Overrides Function ToString() As String
-            Return FileName
-        End Function
     End Class
 
 End Namespace

@@ -1,5 +1,5 @@
 ' Stand-in for Redemption (the "SSOutlook.SSRDOSession" COM session): RDOSession, bound to the
-' Outlook stand-in's NameSpace through MAPIOBJECT, looks folders up by EntryID; RDOFolder wraps
+' Outlook stand-in's NameSpace through MAPIOBJECT, looks folders up by EntryID; RDOFolder stands for
 ' the folder it found. VB's CreateObject("SSOutlook.SSRDOSession", "") finds RDOSession by its
 ' ProgId in the loaded Stubs assembly.
 
@@ -16,53 +16,23 @@ Namespace Redemption
         Public Sub New()
         End Sub
 
-        ''' <summary>The Outlook NameSpace (an Outlook Application is taken as its namespace).</summary>
-        Public Property MAPIOBJECT As Object
-            Get
-                Return m_ns
-            End Get
+        ''' <summary>The Outlook NameSpace whose MAPI session this session shares.</summary>
+        Public WriteOnly Property MAPIOBJECT As Object
             Set(value As Object)
-                If TypeOf value Is Microsoft.Office.Interop.Outlook.Application Then
-                    m_ns = DirectCast(value, Microsoft.Office.Interop.Outlook.Application).Session
-                Else
-                    m_ns = DirectCast(value, Microsoft.Office.Interop.Outlook.NameSpace)
-                End If
+                m_ns = DirectCast(value, Microsoft.Office.Interop.Outlook.NameSpace)
             End Set
         End Property
 
         ''' <summary>The folder with that EntryID; throws, as Outlook does, when there is none.</summary>
         Public Function GetFolderFromID(entryId As String, Optional storeId As Object = Nothing) As RDOFolder
             If m_ns Is Nothing Then Throw New COMException("The session is not logged on (MAPIOBJECT was not set).")
-            Return New RDOFolder(m_ns.GetFolderFromID(entryId, storeId))
+            m_ns.GetFolderFromID(entryId, storeId)
+            Return New RDOFolder
         End Function
     End Class
 
-    ''' <summary>A folder found by RDOSession.</summary>
+    ''' <summary>A folder found by RDOSession (the add-in only tests whether one was found).</summary>
     Public Class RDOFolder
-
-        Private m_folder As Microsoft.Office.Interop.Outlook.MAPIFolder
-
-        Friend Sub New(folder As Microsoft.Office.Interop.Outlook.MAPIFolder)
-            m_folder = folder
-        End Sub
-
-        Public ReadOnly Property Name As String
-            Get
-                Return m_folder.Name
-            End Get
-        End Property
-
-        Public ReadOnly Property EntryID As String
-            Get
-                Return m_folder.EntryID
-            End Get
-        End Property
-
-        Public ReadOnly Property StoreID As String
-            Get
-                Return m_folder.StoreID
-            End Get
-        End Property
     End Class
 
 End Namespace
