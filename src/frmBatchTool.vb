@@ -19,8 +19,6 @@ Partial Friend Class frmBatchTool
     Private m_keepGoing As Boolean
     Private m_running As Boolean
 
-    Private Declare Function GetActiveWindow Lib "user32" () As Integer
-
 #End Region
 
 #Region " Public Properties "
@@ -101,7 +99,7 @@ Partial Friend Class frmBatchTool
 
         End If
 
-        chosen = YSUtil_ChooseFolder_Display(GetActiveWindow(), title, True, startFolder)
+        chosen = YSUtil_ChooseFolder_Display(0, title, True, startFolder)
 
         If chosen <> "" Then
             target.Text = chosen

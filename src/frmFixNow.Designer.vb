@@ -7,17 +7,6 @@ Partial Class frmFixNow
         'This call is required by the Windows Form Designer.
         InitializeComponent()
     End Sub
-    'Form overrides dispose to clean up the component list.
-    <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
-        If Disposing Then
-            If Not components Is Nothing Then
-                components.Dispose()
-            End If
-        End If
-        MyBase.Dispose(Disposing)
-    End Sub
-    'Required by the Windows Form Designer
-    Private components As System.ComponentModel.IContainer
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.
     'Do not modify it using the code editor.

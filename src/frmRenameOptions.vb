@@ -12,9 +12,6 @@ Partial Friend Class frmRenameOptions
     Private m_rule As CRule
     Private m_langStrings As Dictionary(Of String, String)
 
-    ''' <summary>The pattern a new rule starts with, and the one the Default button restores.</summary>
-    Friend Const DefaultPattern As String = "%date% %filename%"
-
 #End Region
 
 #Region " Public Properties "
@@ -53,18 +50,7 @@ Partial Friend Class frmRenameOptions
 
         YSUtil_SetTheme(Me)
 
-        If m_rule Is Nothing Then
-            YSUtil_MsgBox("Error occurred.  No rule was given.", MsgBoxResult.Ok, "AttachmentSavePro.RenameOptions.Load")
-            Exit Sub
-
-        End If
-
         txtPattern.Text = m_rule.SaveOptionsRenamePattern
-
-        If Trim(txtPattern.Text) = "" Then
-            txtPattern.Text = DefaultPattern
-
-        End If
 
         Exit Sub
 
@@ -76,43 +62,25 @@ Bye:
 
     Private Sub cmdDefault_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDefault.Click
 
-        txtPattern.Text = DefaultPattern
+        txtPattern.Text = CRule.DefaultRenamePattern
 
     End Sub
 
     ''' <summary>
-    ''' Writes the pattern to the rule and closes with DialogResult OK. An empty pattern is refused.
+    ''' Writes the pattern to the rule and closes with DialogResult OK.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
         On Error GoTo Bye
 
-        If Trim(txtPattern.Text) = "" Then
-            YSUtil_MsgBox("Please enter a pattern, or click Default.", , Text)
-            Exit Sub
-
-        End If
-
-        If Not m_rule Is Nothing Then
-            m_rule.SaveOptionsRenamePattern = Trim(txtPattern.Text)
-
-        End If
-
+        m_rule.SaveOptionsRenamePattern = Trim(txtPattern.Text)
         DialogResult = System.Windows.Forms.DialogResult.OK
-        Close()
 
         Exit Sub
 
 Bye:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, , "AttachmentSavePro.RenameOptions.OK")
         Err.Clear()
-
-    End Sub
-
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-
-        DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Close()
 
     End Sub
 

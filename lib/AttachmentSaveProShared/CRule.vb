@@ -28,6 +28,9 @@ Partial Public Class CRule
 
     Private m_tag As String = ""
 
+    ''' <summary>The extension of each SaveOptionsEmailFormat (= OlSaveAsType value).</summary>
+    Friend Shared ReadOnly EmailExtensions() As String = {".txt", ".rtf", ".oft", ".msg", ".docx", ".html"}
+
 #Region "General"
 
     ''' <summary>Id of the rule; 0, 1 and 2 are the button rules. Not copied by CopyRuleTo.</summary>
@@ -94,7 +97,8 @@ Partial Public Class CRule
     ''' Pattern of a renamed file: %date% (received, yyyy-MM-dd), %sender%, %subject%, %filename%
     ''' (original name without extension); the original extension is always kept.
     ''' </summary>
-    Public Property SaveOptionsRenamePattern As String = "%date% %filename%"
+    Public Property SaveOptionsRenamePattern As String = DefaultRenamePattern
+    Public Const DefaultRenamePattern As String = "%date% %filename%"
     Public Property SaveOptionsRootSaveFolder As String = ""
     Public Property SaveOptionsMimicWanted As Boolean
     Public Property SaveOptionsIncludeMailboxNameWanted As Boolean
@@ -321,11 +325,10 @@ Partial Public Class CRule
     Public Function ActionsAsText() As String
         Dim parts As New List(Of String)
         Dim saved As New List(Of String)
-        Dim formats() As String = {".txt", ".rtf", ".oft", ".msg", ".docx", ".html"}
 
         If SaveOptionsSaveEmailsWanted Then
-            If SaveOptionsEmailFormat >= 0 AndAlso SaveOptionsEmailFormat < formats.Length Then
-                saved.Add("e-mails as " & formats(SaveOptionsEmailFormat))
+            If SaveOptionsEmailFormat >= 0 AndAlso SaveOptionsEmailFormat < EmailExtensions.Length Then
+                saved.Add("e-mails as " & EmailExtensions(SaveOptionsEmailFormat))
             Else
                 saved.Add("e-mails")
             End If
@@ -364,7 +367,7 @@ Partial Public Class CRule
         Return Capitalized(String.Join("; ", parts))
     End Function
 
-    Private Shared Function IsCategory(value As String) As Boolean
+    Friend Shared Function IsCategory(value As String) As Boolean
         Return Not String.IsNullOrEmpty(value) AndAlso value <> "(none)"
     End Function
 

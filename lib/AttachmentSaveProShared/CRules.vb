@@ -117,14 +117,13 @@ Public Class CRules
     End Function
 
     ''' <summary>
-    ''' Writes every rule to path ("" = the store, whose folder is created when missing).
+    ''' Writes every rule to path ("" = the store).
     ''' Returns False when the file cannot be written.
     ''' </summary>
     Public Function Save(Optional path As String = "") As Boolean
         Try
             If String.IsNullOrEmpty(path) Then
                 path = FetchRulesLocation()
-                Directory.CreateDirectory(System.IO.Path.GetDirectoryName(path))
             End If
 
             Dim root As New XElement("rules")

@@ -20,8 +20,6 @@ Public Class CSaveItem
     Private m_langStrings As Dictionary(Of String, String)
     Private m_rule As CRule
 
-    ' Index = CRule.SaveOptionsEmailFormat = OlSaveAsType value.
-    Private Shared ReadOnly m_emailExtensions() As String = {".txt", ".rtf", ".oft", ".msg", ".docx", ".html"}
 
     Private Const m_linkPattern As String = "<(file:[^>\r\n]+)>"
 
@@ -179,12 +177,12 @@ Public Class CSaveItem
 
         Dim format As Integer = m_rule.SaveOptionsEmailFormat
 
-        If format < 0 OrElse format >= m_emailExtensions.Length Then format = Microsoft.Office.Interop.Outlook.OlSaveAsType.olMSG
+        If format < 0 OrElse format >= CRule.EmailExtensions.Length Then format = Microsoft.Office.Interop.Outlook.OlSaveAsType.olMSG
 
         Dim subject As String = If(CStr(item.Subject), "").Trim()
         If subject = "" Then subject = "Untitled"
 
-        Dim target As String = FreeFileName(saveFolder, FileNameFor(item, subject) & m_emailExtensions(format))
+        Dim target As String = FreeFileName(saveFolder, FileNameFor(item, subject) & CRule.EmailExtensions(format))
 
         Try
             RaiseEvent Progress(Path.GetFileName(target))
@@ -279,7 +277,7 @@ Public Class CSaveItem
 
         If m_rule.SaveOptionsAutomaticRenameWanted Then
             name = If(m_rule.SaveOptionsRenamePattern, "")
-            If name.Trim() = "" Then name = "%date% %filename%"
+            If name.Trim() = "" Then name = CRule.DefaultRenamePattern
 
             name = Strings.Replace(name, "%date%", CDate(item.ReceivedTime).ToString("yyyy-MM-dd"), , , CompareMethod.Text)
             name = Strings.Replace(name, "%sender%", CStr(item.SenderName), , , CompareMethod.Text)
@@ -423,7 +421,7 @@ Public Class CSaveItem
 
     Private Shared Sub AddCategory(ByVal item As Object, ByVal category As String)
 
-        If category Is Nothing OrElse category.Trim() = "" OrElse category = "(none)" Then Exit Sub
+        If Not CRule.IsCategory(category) OrElse category.Trim() = "" Then Exit Sub
 
         Dim current As String = If(CStr(item.Categories), "")
 

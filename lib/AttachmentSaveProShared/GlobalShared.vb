@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Globalization
 Imports System.IO
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports ElnetoShared.CYSUtil
 
 ''' <summary>
@@ -11,30 +12,15 @@ Imports ElnetoShared.CYSUtil
 ''' </summary>
 Public Class GlobalShared
 
-    Private Shared ReadOnly m_logLock As New Object
-
-    ''' <summary>
-    ''' Name of the log file in the add-in's data folder.
-    ''' </summary>
-    Public Const LogFileName As String = "AttachmentSavePro.log"
-
     ''' <summary>
     ''' Appends one line, "yyyy-MM-dd HH:mm:ss.fff  stepName: message", to AttachmentSavePro.log in
-    ''' the add-in's data folder (created when missing). Logging must never break the caller, so
-    ''' every failure is swallowed.
+    ''' the add-in's data folder. Logging must never break the caller, so every failure is swallowed.
     ''' </summary>
     Public Shared Sub WriteToLog(stepName As String, message As String)
         Try
-            Dim folder As String = YSUtil_GetAppDataFolder(False)
-            If String.IsNullOrEmpty(folder) Then
-                Exit Sub
-            End If
             Dim line As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture) &
                                  "  " & stepName & ": " & message & Environment.NewLine
-            SyncLock m_logLock
-                Directory.CreateDirectory(folder)
-                File.AppendAllText(Path.Combine(folder, LogFileName), line, New UTF8Encoding(False))
-            End SyncLock
+            File.AppendAllText(YSUtil_GetAppDataFolder(False) & "AttachmentSavePro.log", line, New UTF8Encoding(False))
         Catch
             ' Never let logging fail the caller.
         End Try
@@ -46,28 +32,7 @@ Public Class GlobalShared
     ''' of a drive ("C:\"). For example "\Inbox\Re: a|b?" with "-" gives "\Inbox\Re- a-b-".
     ''' </summary>
     Public Shared Function MakeValidPath(path As String, replacement As String) As String
-        If String.IsNullOrEmpty(path) Then
-            Return ""
-        End If
-        If replacement Is Nothing Then
-            replacement = ""
-        End If
-
-        Dim result As New StringBuilder(path.Length)
-        Dim c As Char
-        Dim i As Integer
-        For i = 0 To path.Length - 1
-            c = path(i)
-            If AscW(c) < 32 OrElse "<>""|?*".IndexOf(c) >= 0 Then
-                result.Append(replacement)
-            ElseIf c = ":"c AndAlso Not (i = 1 AndAlso Char.IsLetter(path(0))) Then
-                ' Only a drive letter's colon may stay.
-                result.Append(replacement)
-            Else
-                result.Append(c)
-            End If
-        Next
-        Return result.ToString()
+        Return Regex.Replace(If(path, ""), "[\x00-\x1F<>""|?*]|(?<!^[A-Za-z]):", If(replacement, ""))
     End Function
 
 End Class
