@@ -180,8 +180,8 @@ DoError:
                 m_lastHotHelp = ""
             Case "ModuleConfiguredCorrectly"
                 Dim sSavePath As String = GetSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "SavePath", "")
-                ' "yes" is returned only when SavePath is empty or whitespace.
-                If Trim(sSavePath) = "" Then
+                ' "yes" is returned only when SavePath holds more than whitespace.
+                If Trim(sSavePath) <> "" Then
                     sRetVal = "yes"
                 End If
         End Select
@@ -261,6 +261,7 @@ DoError:
                 End If
                 ruleList.Save("")
             End If
+            EditRuleForm.Dispose()
 
 
         End If
@@ -433,6 +434,7 @@ DoError:
         processForm.OutlookApplication = m_host.OutlookApplication
         processForm.Engine = m_host.Engine
         processForm.ShowDialog()
+        processForm.Dispose()
         Return
 DoError:
         YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, 0, "AttachmentSaveProProp.cmdProcessNow.Click")
@@ -451,6 +453,7 @@ DoError:
         fixForm.Engine = m_host.Engine
 
         fixForm.ShowDialog()
+        fixForm.Dispose()
         outlookApp = Nothing
     End Sub
 
@@ -463,6 +466,7 @@ DoError:
         updateForm.Engine = m_host.Engine
 
         updateForm.ShowDialog()
+        updateForm.Dispose()
     End Sub
 
     Private Sub cmdUndo_Click(sender As Object, e As EventArgs) Handles cmdUndo.Click
@@ -472,5 +476,6 @@ DoError:
         undoForm.OutlookApplication = m_host.OutlookApplication
         undoForm.Engine = (m_host.engine)
         undoForm.ShowDialog()
+        undoForm.Dispose()
     End Sub
 End Class

@@ -90,13 +90,15 @@ Partial Public Class frmEditRule
                         m_formClosing = True
                         cmdOk_Click(Me, New System.EventArgs)
                     Else
-                        ' Cancel in the prompt keeps the dialog open.
+                        ' Cancel in the prompt keeps the dialog open, so AllDone is not raised.
                         e.Cancel = True
+                        Exit Sub
                     End If
                 End If
             Else
                 m_result = MsgBoxResult.Cancel
                 RaiseEvent AllDone(m_result)
+                Exit Sub
             End If
         End If
 
@@ -669,6 +671,7 @@ ErrorHandler:
         form.Rule = m_rule
         form.LangStrings = m_langStrings
         form.ShowDialog()
+        form.Dispose()
     End Sub
     Private Sub C1Button1_Click(sender As Object, e As EventArgs) Handles C1Button1.Click
 

@@ -453,7 +453,8 @@ ErrorHandler: '
 
     End Sub
     Private Sub grdRules_DoubleClick(sender As Object, e As System.EventArgs) Handles grdRules.DoubleClick
-        cmdEdit_Click(sender, e)
+        ' Edit is off while the editor is open, so a double-click does not take over that edit.
+        If cmdEdit.Enabled Then cmdEdit_Click(sender, e)
     End Sub
     Private Sub cmdEdit_Click(sender As System.Object, e As System.EventArgs) Handles cmdEdit.Click
 

@@ -304,6 +304,16 @@ Bye:
 
     End Sub
 
+    Private Sub cmdCancel_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.EnabledChanged
+
+        ' Cancel is on only while a run goes on. Meanwhile no second run may start and the folder
+        ' list the run walks may not change.
+        cmdProcessNow.Enabled = Not cmdCancel.Enabled
+        cmdSingleFolder.Enabled = Not cmdCancel.Enabled
+        cmdMultiFolder.Enabled = Not cmdCancel.Enabled
+
+    End Sub
+
     Private Sub cmdEditRule_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEditRule.Click
 
         EditButtonRule("Process Now (options button)")
@@ -382,6 +392,8 @@ Bye:
         maxLines = 24
         If totalCount = 0 Then
             MsgBox(YSUtil_GetHelpForControl(m_langStrings, 276), , "Attachment Save Pro")
+            cmdCancel.Enabled = False
+            m_engine.YSSendMessageToModule("EngineQueue", "AttachmentSavePro; Status:Ready")
             Exit Sub
         End If
 
@@ -624,7 +636,7 @@ Bye:
 Bye:
 
         ' Change to ready
-        m_engine.YSSendMessageToModule("EngineQueue", "AttachmentSavePro; Status:Ready")
+        If Not m_engine Is Nothing Then m_engine.YSSendMessageToModule("EngineQueue", "AttachmentSavePro; Status:Ready")
 
         YSUtil_MsgBox("Error occurred.  LastLineNumber: " & maxLines & ";  Reason: " & Err.Description, , "ProcessNow")
 
@@ -702,6 +714,7 @@ Bye:
                 rule.DateModified = Now
                 rules.Save("")
             End If
+            editForm.Dispose()
 
         End If
 

@@ -113,7 +113,9 @@ Public Class EditorTests
         Assert.That(again.cboSpecificEmailFormats1.SelectedIndex, [Is].EqualTo(0))
         Assert.That(again.optReadWriteStatusReadOnly.Checked And again.optActionsPostProcessMarkAsUnread.Checked, [Is].True)
         Assert.That(again.cboActionsCategoriesSuccessful.Text, [Is].EqualTo("Saved"))
+        Dim before As Integer = m_results.Count
         again.Close()
+        Assert.That(m_results.Count, [Is].EqualTo(before + 1), "AllDone is raised once")
         Assert.That(m_results.Last(), [Is].EqualTo(MsgBoxResult.Cancel), "closing unchanged raises AllDone(Cancel) without asking")
     End Sub
 
@@ -145,6 +147,10 @@ Public Class EditorTests
         Assert.That(editor.txtTag.Enabled, [Is].False, "the toolbar rules keep their names")
 
         editor.chkSaveOptionsSaveEmailsWanted.Checked = True
+        Using New DialogAnswerer("Cancel")
+            editor.Close()
+        End Using
+        Assert.That(editor.Visible And m_results.Count = 0, [Is].True, "Cancel in the prompt keeps the editor open and raises no AllDone")
         Using answers As New DialogAnswerer("Yes")
             editor.Close()
             Assert.That(answers.Seen.Single(), Does.Contain("Save changes?"))

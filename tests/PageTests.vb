@@ -64,9 +64,9 @@ Public Class PageTests
         Assert.That(page.vsIndexTab1.Enabled, [Is].True)
 
         Assert.That(api.SendPropMessage("ResetHelpText", ""), [Is].EqualTo("ok"))
-        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("yes"))
+        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("ok"), "no save path yet")
         SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "SavePath", "/tmp/saved")
-        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("ok"))
+        Assert.That(api.SendPropMessage("ModuleConfiguredCorrectly", ""), [Is].EqualTo("yes"))
         Assert.That(api.SendPropMessage("SomethingElse", ""), [Is].EqualTo("ok"))
     End Sub
 End Class

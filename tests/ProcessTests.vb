@@ -72,25 +72,54 @@ Public Class ProcessTests
         Dim started As Date = Now.AddSeconds(-2)
 
         Dim form As New frmProcessNow
+        Dim engine As New RecordingEngine With {.olApp = m_olApp}
         form.OutlookApplication = m_olApp
-        form.Engine = New ElnetoInterfaceEngine.CSIEngine(m_olApp)
+        form.Engine = engine
         form.Show()
+        Using New DialogAnswerer("OK")
+            CallPrivate(form, "cmdProcessNow_Click", form, EventArgs.Empty)
+        End Using
+        Assert.That(engine.Messages, [Is].EqualTo({"AttachmentSavePro; Status:Busy", "AttachmentSavePro; Status:Ready"}), "no folder: the engine is ready again")
+        Assert.That(form.cmdCancel.Enabled, [Is].False)
         Dim folders As Dictionary(Of String, ElnetoShared.CFolder) = GetPrivate(form, "m_synchronizeFolderList")
         folders.Add(m_inbox.EntryID & ":" & m_inbox.StoreID, New ElnetoShared.CFolder With {.Name = m_inbox.Name, .EntryId = m_inbox.EntryID, .StoreId = m_inbox.StoreID})
 
         Dim seen As List(Of String)
         Using answerer As New DialogAnswerer("OK")
+            ' A second click on Process Now while the run goes on starts no second run.
+            form.BeginInvoke(New Action(Sub() DialogAnswerer.ClickButton(form, "Process Now")))
             CallPrivate(form, "cmdProcessNow_Click", form, EventArgs.Empty)
             seen = answerer.Seen
         End Using
         Dim details As String = form.lblDetails.Text
         form.Close()
 
-        Assert.That(seen.Exists(Function(s) s.Contains("Processing complete")), String.Join(" | ", seen.ToArray()))
+        Assert.That(seen.FindAll(Function(s) s.Contains("Processing complete")).Count, [Is].EqualTo(1), String.Join(" | ", seen.ToArray()))
+        Assert.That(form.cmdProcessNow.Enabled, [Is].True)
         Assert.That(SavedNames(), [Is].EqualTo({"Invoice-2026-114.pdf", "Proposal.docx", "Q3-report.csv", "logo.png", "notes.txt"}))
         Assert.That(details, [Is].EqualTo("Invoice-2026-114.pdf"), "the detail label names the last file saved (the Inbox is walked from its last mail)")
         Assert.That(New CRules().LoadButtonRule(CRules.ProcessNowButtonTag).DateLastUsed, [Is].GreaterThanOrEqualTo(started))
+
+        ' Opened with neither engine nor Outlook: the run ends in its error message, not a crash.
+        Dim bare As New frmProcessNow
+        Using answers As New DialogAnswerer("OK", "OK")
+            bare.Show()
+            CallPrivate(bare, "cmdProcessNow_Click", bare, EventArgs.Empty)
+            Assert.That(answers.Seen.Last(), Does.Contain("Error occurred"))
+        End Using
+        bare.Close()
     End Sub
+
+    ''' <summary>An engine that keeps the messages sent to it.</summary>
+    Private Class RecordingEngine
+        Implements ElnetoInterfaceEngine.IEngineAPI
+        Public ReadOnly Messages As New List(Of String)
+        Public Property olApp As Outlook.Application Implements ElnetoInterfaceEngine.IEngineAPI.olApp
+
+        Public Sub YSSendMessageToModule(moduleName As String, message As String) Implements ElnetoInterfaceEngine.IEngineAPI.YSSendMessageToModule
+            Messages.Add(message)
+        End Sub
+    End Class
 
     <Test>
     Public Sub MatchingTakesMailsOnlyAndEveryMailWhenAllIsTicked()

@@ -60,7 +60,10 @@ Public Class RuleGridTests
 
         CallPrivate(grid, "cmdAdd_Click", grid, EventArgs.Empty)
         Assert.That(grid.cmdEdit.Enabled, [Is].False, "no second edit while the editor is open")
+        SelectRows(grid, 2)
+        CallPrivate(grid, "grdRules_DoubleClick", grid, EventArgs.Empty)
         Dim added As frmEditRule = Editor(grid)
+        Assert.That(added.Rule.Tag, [Is].EqualTo("Rule 4"), "a double-click leaves the open edit alone")
         Assert.That(added.lstFolderName.Items.Count, [Is].EqualTo(1), "a new rule watches the Inbox")
         added.txtTag.Text = "Invoices"
         CallPrivate(added, "cmdOk_Click", added, EventArgs.Empty)
