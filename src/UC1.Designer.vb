@@ -38,10 +38,10 @@ Partial Class UC1
         Me.C1DockingTabPage2 = New C1.Win.C1Command.C1DockingTabPage()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
         Me.C1SuperLabel8 = New C1.Win.C1SuperTooltip.C1SuperLabel()
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio = New C1.Win.C1Input.C1Button()
+        Me.cmdEditToolbarButtonSaveEmails = New C1.Win.C1Input.C1Button()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
         Me.C1SuperLabel7 = New C1.Win.C1SuperTooltip.C1SuperLabel()
-        Me.cmdEditToolbarButtonSaveAsPDF = New C1.Win.C1Input.C1Button()
+        Me.cmdEditToolbarButtonSaveAttachments = New C1.Win.C1Input.C1Button()
         Me.grpGeneralToolbarButtonOptions = New System.Windows.Forms.GroupBox()
         Me.chkPromptBeforeFolderSaveWanted = New System.Windows.Forms.CheckBox()
         Me.C1DockingTabPage5 = New C1.Win.C1Command.C1DockingTabPage()
@@ -52,7 +52,7 @@ Partial Class UC1
         Me.lblUndo = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.cmdUpdateNow = New C1.Win.C1Input.C1Button()
         Me.lblUpdateNow = New C1.Win.C1SuperTooltip.C1SuperLabel()
-        Me.cmdProcessNow2 = New C1.Win.C1Input.C1Button()
+        Me.cmdProcessNow = New C1.Win.C1Input.C1Button()
         Me.Label7 = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -67,9 +67,9 @@ Partial Class UC1
         CType(Me.cmdShowRules, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.C1DockingTabPage2.SuspendLayout()
         Me.GroupBox4.SuspendLayout()
-        CType(Me.cmdEditToolbarButtonSaveAsPDFPortfolio, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdEditToolbarButtonSaveEmails, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox3.SuspendLayout()
-        CType(Me.cmdEditToolbarButtonSaveAsPDF, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdEditToolbarButtonSaveAttachments, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpGeneralToolbarButtonOptions.SuspendLayout()
         Me.C1DockingTabPage5.SuspendLayout()
         Me.Frame8.SuspendLayout()
@@ -77,7 +77,7 @@ Partial Class UC1
         Me.Frame1.SuspendLayout()
         CType(Me.cmdUndo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdUpdateNow, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.cmdProcessNow2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdProcessNow, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'OpenFileDialog1
@@ -222,7 +222,7 @@ Partial Class UC1
         'GroupBox4
         '
         Me.GroupBox4.Controls.Add(Me.C1SuperLabel8)
-        Me.GroupBox4.Controls.Add(Me.cmdEditToolbarButtonSaveAsPDFPortfolio)
+        Me.GroupBox4.Controls.Add(Me.cmdEditToolbarButtonSaveEmails)
         Me.GroupBox4.Location = New System.Drawing.Point(9, 189)
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.Size = New System.Drawing.Size(444, 95)
@@ -239,21 +239,21 @@ Partial Class UC1
         Me.C1SuperLabel8.Text = "Edit the rule associated with the save email(s) toolbar button:"
         Me.C1SuperLabel8.UseMnemonic = True
         '
-        'cmdEditToolbarButtonSaveAsPDFPortfolio
+        'cmdEditToolbarButtonSaveEmails
         '
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.Location = New System.Drawing.Point(246, 37)
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.Name = "cmdEditToolbarButtonSaveAsPDFPortfolio"
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.Size = New System.Drawing.Size(121, 26)
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.TabIndex = 9
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.Text = "&Edit..."
-        Me.ToolTip1.SetToolTip(Me.cmdEditToolbarButtonSaveAsPDFPortfolio, "Edit the rule for Save Email toolbar button")
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.UseVisualStyleBackColor = True
-        Me.cmdEditToolbarButtonSaveAsPDFPortfolio.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.cmdEditToolbarButtonSaveEmails.Location = New System.Drawing.Point(246, 37)
+        Me.cmdEditToolbarButtonSaveEmails.Name = "cmdEditToolbarButtonSaveEmails"
+        Me.cmdEditToolbarButtonSaveEmails.Size = New System.Drawing.Size(121, 26)
+        Me.cmdEditToolbarButtonSaveEmails.TabIndex = 9
+        Me.cmdEditToolbarButtonSaveEmails.Text = "&Edit..."
+        Me.ToolTip1.SetToolTip(Me.cmdEditToolbarButtonSaveEmails, "Edit the rule for Save Email toolbar button")
+        Me.cmdEditToolbarButtonSaveEmails.UseVisualStyleBackColor = True
+        Me.cmdEditToolbarButtonSaveEmails.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
         '
         'GroupBox3
         '
         Me.GroupBox3.Controls.Add(Me.C1SuperLabel7)
-        Me.GroupBox3.Controls.Add(Me.cmdEditToolbarButtonSaveAsPDF)
+        Me.GroupBox3.Controls.Add(Me.cmdEditToolbarButtonSaveAttachments)
         Me.GroupBox3.Location = New System.Drawing.Point(9, 85)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(444, 95)
@@ -270,16 +270,16 @@ Partial Class UC1
         Me.C1SuperLabel7.Text = "Edit the rule associated with the save attachment(s) toolbar button:"
         Me.C1SuperLabel7.UseMnemonic = True
         '
-        'cmdEditToolbarButtonSaveAsPDF
+        'cmdEditToolbarButtonSaveAttachments
         '
-        Me.cmdEditToolbarButtonSaveAsPDF.Location = New System.Drawing.Point(246, 37)
-        Me.cmdEditToolbarButtonSaveAsPDF.Name = "cmdEditToolbarButtonSaveAsPDF"
-        Me.cmdEditToolbarButtonSaveAsPDF.Size = New System.Drawing.Size(121, 26)
-        Me.cmdEditToolbarButtonSaveAsPDF.TabIndex = 9
-        Me.cmdEditToolbarButtonSaveAsPDF.Text = "&Edit..."
-        Me.ToolTip1.SetToolTip(Me.cmdEditToolbarButtonSaveAsPDF, "Edit the rule for Save Attachment toolbar button")
-        Me.cmdEditToolbarButtonSaveAsPDF.UseVisualStyleBackColor = True
-        Me.cmdEditToolbarButtonSaveAsPDF.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
+        Me.cmdEditToolbarButtonSaveAttachments.Location = New System.Drawing.Point(246, 37)
+        Me.cmdEditToolbarButtonSaveAttachments.Name = "cmdEditToolbarButtonSaveAttachments"
+        Me.cmdEditToolbarButtonSaveAttachments.Size = New System.Drawing.Size(121, 26)
+        Me.cmdEditToolbarButtonSaveAttachments.TabIndex = 9
+        Me.cmdEditToolbarButtonSaveAttachments.Text = "&Edit..."
+        Me.ToolTip1.SetToolTip(Me.cmdEditToolbarButtonSaveAttachments, "Edit the rule for Save Attachment toolbar button")
+        Me.cmdEditToolbarButtonSaveAttachments.UseVisualStyleBackColor = True
+        Me.cmdEditToolbarButtonSaveAttachments.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2007Blue
         '
         'grpGeneralToolbarButtonOptions
         '
@@ -339,7 +339,7 @@ Partial Class UC1
         Me.Frame1.Controls.Add(Me.lblUndo)
         Me.Frame1.Controls.Add(Me.cmdUpdateNow)
         Me.Frame1.Controls.Add(Me.lblUpdateNow)
-        Me.Frame1.Controls.Add(Me.cmdProcessNow2)
+        Me.Frame1.Controls.Add(Me.cmdProcessNow)
         Me.Frame1.Controls.Add(Me.Label7)
         Me.Frame1.Location = New System.Drawing.Point(13, 30)
         Me.Frame1.Name = "Frame1"
@@ -386,14 +386,14 @@ Partial Class UC1
         Me.lblUpdateNow.Text = "Update URL links in already processed emails:"
         Me.lblUpdateNow.UseMnemonic = True
         '
-        'cmdProcessNow2
+        'cmdProcessNow
         '
-        Me.cmdProcessNow2.Location = New System.Drawing.Point(268, 44)
-        Me.cmdProcessNow2.Name = "cmdProcessNow2"
-        Me.cmdProcessNow2.Size = New System.Drawing.Size(96, 22)
-        Me.cmdProcessNow2.TabIndex = 1
-        Me.cmdProcessNow2.Text = "&Process Now..."
-        Me.cmdProcessNow2.UseVisualStyleBackColor = True
+        Me.cmdProcessNow.Location = New System.Drawing.Point(268, 44)
+        Me.cmdProcessNow.Name = "cmdProcessNow"
+        Me.cmdProcessNow.Size = New System.Drawing.Size(96, 22)
+        Me.cmdProcessNow.TabIndex = 1
+        Me.cmdProcessNow.Text = "&Process Now..."
+        Me.cmdProcessNow.UseVisualStyleBackColor = True
         '
         'Label7
         '
@@ -425,9 +425,9 @@ Partial Class UC1
         CType(Me.cmdShowRules, System.ComponentModel.ISupportInitialize).EndInit()
         Me.C1DockingTabPage2.ResumeLayout(False)
         Me.GroupBox4.ResumeLayout(False)
-        CType(Me.cmdEditToolbarButtonSaveAsPDFPortfolio, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdEditToolbarButtonSaveEmails, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox3.ResumeLayout(False)
-        CType(Me.cmdEditToolbarButtonSaveAsPDF, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdEditToolbarButtonSaveAttachments, System.ComponentModel.ISupportInitialize).EndInit()
         Me.grpGeneralToolbarButtonOptions.ResumeLayout(False)
         Me.grpGeneralToolbarButtonOptions.PerformLayout()
         Me.C1DockingTabPage5.ResumeLayout(False)
@@ -436,7 +436,7 @@ Partial Class UC1
         Me.Frame1.ResumeLayout(False)
         CType(Me.cmdUndo, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.cmdUpdateNow, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.cmdProcessNow2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdProcessNow, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
@@ -454,10 +454,10 @@ Partial Class UC1
     Friend WithEvents lblRulesInstructions As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents C1SuperLabel8 As C1.Win.C1SuperTooltip.C1SuperLabel
-    Friend WithEvents cmdEditToolbarButtonSaveAsPDFPortfolio As C1.Win.C1Input.C1Button
+    Friend WithEvents cmdEditToolbarButtonSaveEmails As C1.Win.C1Input.C1Button
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents C1SuperLabel7 As C1.Win.C1SuperTooltip.C1SuperLabel
-    Friend WithEvents cmdEditToolbarButtonSaveAsPDF As C1.Win.C1Input.C1Button
+    Friend WithEvents cmdEditToolbarButtonSaveAttachments As C1.Win.C1Input.C1Button
     Friend WithEvents grpGeneralToolbarButtonOptions As System.Windows.Forms.GroupBox
     Friend WithEvents chkPromptBeforeFolderSaveWanted As System.Windows.Forms.CheckBox
     Friend WithEvents chkExceptionsSuppressSuccessPromptsWanted As System.Windows.Forms.CheckBox
@@ -470,7 +470,7 @@ Partial Class UC1
     Friend WithEvents lblUndo As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents cmdUpdateNow As C1.Win.C1Input.C1Button
     Friend WithEvents lblUpdateNow As C1.Win.C1SuperTooltip.C1SuperLabel
-    Friend WithEvents cmdProcessNow2 As C1.Win.C1Input.C1Button
+    Friend WithEvents cmdProcessNow As C1.Win.C1Input.C1Button
     Friend WithEvents Label7 As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class

@@ -188,11 +188,11 @@ DoError:
         Return sRetVal
     End Function
 
-    Private Sub cmdEditToolbarButtonSaveAsPDF_Click(sender As Object, e As EventArgs) Handles cmdEditToolbarButtonSaveAsPDF.Click
+    Private Sub cmdEditToolbarButtonSaveAttachments_Click(sender As Object, e As EventArgs) Handles cmdEditToolbarButtonSaveAttachments.Click
         EditButtonRule("Save Attachments (toolbar button)")
     End Sub
 
-    Private Sub cmdEditToolbarButtonSaveAsPDFPortfolio_Click(sender As Object, e As EventArgs) Handles cmdEditToolbarButtonSaveAsPDFPortfolio.Click
+    Private Sub cmdEditToolbarButtonSaveEmails_Click(sender As Object, e As EventArgs) Handles cmdEditToolbarButtonSaveEmails.Click
         EditButtonRule("Save Emails (toolbar button)")
     End Sub
 
@@ -424,7 +424,7 @@ DoError:
     End Function
 
 
-    Private Sub cmdProcessNow2_Click(sender As Object, e As EventArgs) Handles cmdProcessNow2.Click
+    Private Sub cmdProcessNow_Click(sender As Object, e As EventArgs) Handles cmdProcessNow.Click
         On Error GoTo DoError
 
         ' Apply persists the current checkbox states before the tool opens.

@@ -54,7 +54,7 @@ Partial Class frmEditRule
         Me.C1DockingTabPage2 = New C1.Win.C1Command.C1DockingTabPage()
         Me.chkSaveOptionsSaveAttachmentsWanted = New System.Windows.Forms.CheckBox()
         Me.chkSaveOptionsSaveEmailsWanted = New System.Windows.Forms.CheckBox()
-        Me.frmAttachmentSettings = New System.Windows.Forms.GroupBox()
+        Me.grpAttachmentSettings = New System.Windows.Forms.GroupBox()
         Me.chkSaveOptionsSaveOLEAttachments = New System.Windows.Forms.CheckBox()
         Me.optReadWriteStatusReadWrite = New System.Windows.Forms.RadioButton()
         Me.optReadWriteStatusReadOnly = New System.Windows.Forms.RadioButton()
@@ -68,14 +68,14 @@ Partial Class frmEditRule
         Me.chkSpecificAttachmentsRetainPaperclipWanted = New System.Windows.Forms.CheckBox()
         Me.chkSpecificAttachmentsAddURLWanted = New System.Windows.Forms.CheckBox()
         Me.chkSpecificAttachmentsRemoveAttachmentWanted = New System.Windows.Forms.CheckBox()
-        Me.frmEmailSettings = New System.Windows.Forms.GroupBox()
+        Me.grpEmailSettings = New System.Windows.Forms.GroupBox()
         Me.Label3 = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.cboSpecificEmailFormats1 = New System.Windows.Forms.ComboBox()
         Me.lblEmailFormats1 = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.frameSaveOptions = New System.Windows.Forms.GroupBox()
         Me.chkIncludeMailboxName = New System.Windows.Forms.CheckBox()
-        Me.C1Button1 = New C1.Win.C1Input.C1Button()
-        Me.C1TextBox1 = New C1.Win.C1Input.C1TextBox()
+        Me.cmdSaveOptionsRootSaveFolder = New C1.Win.C1Input.C1Button()
+        Me.txtSaveOptionsRootSaveFolder = New C1.Win.C1Input.C1TextBox()
         Me.C1SuperLabel5 = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.C1SuperLabel1 = New C1.Win.C1SuperTooltip.C1SuperLabel()
         Me.chkSaveOptionsPromptToSaveWanted = New System.Windows.Forms.CheckBox()
@@ -131,12 +131,12 @@ Partial Class frmEditRule
         CType(Me.cmdMultiFolder, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdSingleFolder, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.C1DockingTabPage2.SuspendLayout()
-        Me.frmAttachmentSettings.SuspendLayout()
+        Me.grpAttachmentSettings.SuspendLayout()
         CType(Me.txtSpecificAttachmentsExclusionList, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.frmEmailSettings.SuspendLayout()
+        Me.grpEmailSettings.SuspendLayout()
         Me.frameSaveOptions.SuspendLayout()
-        CType(Me.C1Button1, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.C1TextBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.cmdSaveOptionsRootSaveFolder, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txtSaveOptionsRootSaveFolder, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.cmdRenameOptions, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.C1DockingTabPage3.SuspendLayout()
         Me.grpActions.SuspendLayout()
@@ -688,8 +688,8 @@ Partial Class frmEditRule
         '
         Me.C1DockingTabPage2.Controls.Add(Me.chkSaveOptionsSaveAttachmentsWanted)
         Me.C1DockingTabPage2.Controls.Add(Me.chkSaveOptionsSaveEmailsWanted)
-        Me.C1DockingTabPage2.Controls.Add(Me.frmAttachmentSettings)
-        Me.C1DockingTabPage2.Controls.Add(Me.frmEmailSettings)
+        Me.C1DockingTabPage2.Controls.Add(Me.grpAttachmentSettings)
+        Me.C1DockingTabPage2.Controls.Add(Me.grpEmailSettings)
         Me.C1DockingTabPage2.Controls.Add(Me.frameSaveOptions)
         Me.C1DockingTabPage2.Location = New System.Drawing.Point(1, 24)
         Me.C1DockingTabPage2.Name = "C1DockingTabPage2"
@@ -721,27 +721,27 @@ Partial Class frmEditRule
         Me.chkSaveOptionsSaveEmailsWanted.Text = "Enable saving of emails"
         Me.chkSaveOptionsSaveEmailsWanted.UseVisualStyleBackColor = True
         '
-        'frmAttachmentSettings
+        'grpAttachmentSettings
         '
-        Me.frmAttachmentSettings.Controls.Add(Me.chkSaveOptionsSaveOLEAttachments)
-        Me.frmAttachmentSettings.Controls.Add(Me.optReadWriteStatusReadWrite)
-        Me.frmAttachmentSettings.Controls.Add(Me.optReadWriteStatusReadOnly)
-        Me.frmAttachmentSettings.Controls.Add(Me.optReadWriteStatusDontChange)
-        Me.frmAttachmentSettings.Controls.Add(Me.Label2)
-        Me.frmAttachmentSettings.Controls.Add(Me.txtSpecificAttachmentsExclusionList)
-        Me.frmAttachmentSettings.Controls.Add(Me.lblLinkLocation2)
-        Me.frmAttachmentSettings.Controls.Add(Me.cboSpecificAttachmentsLinkLocation)
-        Me.frmAttachmentSettings.Controls.Add(Me.lblExclusionList)
-        Me.frmAttachmentSettings.Controls.Add(Me.lblLinkLocation)
-        Me.frmAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsRetainPaperclipWanted)
-        Me.frmAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsAddURLWanted)
-        Me.frmAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsRemoveAttachmentWanted)
-        Me.frmAttachmentSettings.Location = New System.Drawing.Point(13, 321)
-        Me.frmAttachmentSettings.Name = "frmAttachmentSettings"
-        Me.frmAttachmentSettings.Size = New System.Drawing.Size(588, 191)
-        Me.frmAttachmentSettings.TabIndex = 15
-        Me.frmAttachmentSettings.TabStop = False
-        Me.frmAttachmentSettings.Text = "Attachment Specific Settings"
+        Me.grpAttachmentSettings.Controls.Add(Me.chkSaveOptionsSaveOLEAttachments)
+        Me.grpAttachmentSettings.Controls.Add(Me.optReadWriteStatusReadWrite)
+        Me.grpAttachmentSettings.Controls.Add(Me.optReadWriteStatusReadOnly)
+        Me.grpAttachmentSettings.Controls.Add(Me.optReadWriteStatusDontChange)
+        Me.grpAttachmentSettings.Controls.Add(Me.Label2)
+        Me.grpAttachmentSettings.Controls.Add(Me.txtSpecificAttachmentsExclusionList)
+        Me.grpAttachmentSettings.Controls.Add(Me.lblLinkLocation2)
+        Me.grpAttachmentSettings.Controls.Add(Me.cboSpecificAttachmentsLinkLocation)
+        Me.grpAttachmentSettings.Controls.Add(Me.lblExclusionList)
+        Me.grpAttachmentSettings.Controls.Add(Me.lblLinkLocation)
+        Me.grpAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsRetainPaperclipWanted)
+        Me.grpAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsAddURLWanted)
+        Me.grpAttachmentSettings.Controls.Add(Me.chkSpecificAttachmentsRemoveAttachmentWanted)
+        Me.grpAttachmentSettings.Location = New System.Drawing.Point(13, 321)
+        Me.grpAttachmentSettings.Name = "grpAttachmentSettings"
+        Me.grpAttachmentSettings.Size = New System.Drawing.Size(588, 191)
+        Me.grpAttachmentSettings.TabIndex = 15
+        Me.grpAttachmentSettings.TabStop = False
+        Me.grpAttachmentSettings.Text = "Attachment Specific Settings"
         '
         'chkSaveOptionsSaveOLEAttachments
         '
@@ -883,17 +883,17 @@ Partial Class frmEditRule
         Me.chkSpecificAttachmentsRemoveAttachmentWanted.Text = "Remove file attachment from the email"
         Me.chkSpecificAttachmentsRemoveAttachmentWanted.UseVisualStyleBackColor = True
         '
-        'frmEmailSettings
+        'grpEmailSettings
         '
-        Me.frmEmailSettings.Controls.Add(Me.Label3)
-        Me.frmEmailSettings.Controls.Add(Me.cboSpecificEmailFormats1)
-        Me.frmEmailSettings.Controls.Add(Me.lblEmailFormats1)
-        Me.frmEmailSettings.Location = New System.Drawing.Point(13, 201)
-        Me.frmEmailSettings.Name = "frmEmailSettings"
-        Me.frmEmailSettings.Size = New System.Drawing.Size(588, 91)
-        Me.frmEmailSettings.TabIndex = 14
-        Me.frmEmailSettings.TabStop = False
-        Me.frmEmailSettings.Text = "Email Specific Settings"
+        Me.grpEmailSettings.Controls.Add(Me.Label3)
+        Me.grpEmailSettings.Controls.Add(Me.cboSpecificEmailFormats1)
+        Me.grpEmailSettings.Controls.Add(Me.lblEmailFormats1)
+        Me.grpEmailSettings.Location = New System.Drawing.Point(13, 201)
+        Me.grpEmailSettings.Name = "grpEmailSettings"
+        Me.grpEmailSettings.Size = New System.Drawing.Size(588, 91)
+        Me.grpEmailSettings.TabIndex = 14
+        Me.grpEmailSettings.TabStop = False
+        Me.grpEmailSettings.Text = "Email Specific Settings"
         '
         'Label3
         '
@@ -929,8 +929,8 @@ Partial Class frmEditRule
         '
         Me.frameSaveOptions.AutoSize = True
         Me.frameSaveOptions.Controls.Add(Me.chkIncludeMailboxName)
-        Me.frameSaveOptions.Controls.Add(Me.C1Button1)
-        Me.frameSaveOptions.Controls.Add(Me.C1TextBox1)
+        Me.frameSaveOptions.Controls.Add(Me.cmdSaveOptionsRootSaveFolder)
+        Me.frameSaveOptions.Controls.Add(Me.txtSaveOptionsRootSaveFolder)
         Me.frameSaveOptions.Controls.Add(Me.C1SuperLabel5)
         Me.frameSaveOptions.Controls.Add(Me.C1SuperLabel1)
         Me.frameSaveOptions.Controls.Add(Me.chkSaveOptionsPromptToSaveWanted)
@@ -957,27 +957,27 @@ Partial Class frmEditRule
         Me.ToolTip1.SetToolTip(Me.chkIncludeMailboxName, "Include the mailbox name in the folder path")
         Me.chkIncludeMailboxName.UseVisualStyleBackColor = True
         '
-        'C1Button1
+        'cmdSaveOptionsRootSaveFolder
         '
-        Me.C1Button1.AutoSize = True
-        Me.C1Button1.Location = New System.Drawing.Point(472, 39)
-        Me.C1Button1.Name = "C1Button1"
-        Me.C1Button1.Size = New System.Drawing.Size(105, 23)
-        Me.C1Button1.TabIndex = 17
-        Me.C1Button1.Text = "&Choose Folder..."
-        Me.C1Button1.UseVisualStyleBackColor = True
-        Me.C1Button1.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2010Blue
+        Me.cmdSaveOptionsRootSaveFolder.AutoSize = True
+        Me.cmdSaveOptionsRootSaveFolder.Location = New System.Drawing.Point(472, 39)
+        Me.cmdSaveOptionsRootSaveFolder.Name = "cmdSaveOptionsRootSaveFolder"
+        Me.cmdSaveOptionsRootSaveFolder.Size = New System.Drawing.Size(105, 23)
+        Me.cmdSaveOptionsRootSaveFolder.TabIndex = 17
+        Me.cmdSaveOptionsRootSaveFolder.Text = "&Choose Folder..."
+        Me.cmdSaveOptionsRootSaveFolder.UseVisualStyleBackColor = True
+        Me.cmdSaveOptionsRootSaveFolder.VisualStyleBaseStyle = C1.Win.C1Input.VisualStyle.Office2010Blue
         '
-        'C1TextBox1
+        'txtSaveOptionsRootSaveFolder
         '
-        Me.C1TextBox1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(177, Byte), Integer), CType(CType(187, Byte), Integer), CType(CType(198, Byte), Integer))
-        Me.C1TextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.C1TextBox1.Location = New System.Drawing.Point(120, 43)
-        Me.C1TextBox1.Name = "C1TextBox1"
-        Me.C1TextBox1.Size = New System.Drawing.Size(346, 18)
-        Me.C1TextBox1.TabIndex = 16
-        Me.C1TextBox1.Tag = Nothing
-        Me.C1TextBox1.TextDetached = True
+        Me.txtSaveOptionsRootSaveFolder.BorderColor = System.Drawing.Color.FromArgb(CType(CType(177, Byte), Integer), CType(CType(187, Byte), Integer), CType(CType(198, Byte), Integer))
+        Me.txtSaveOptionsRootSaveFolder.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtSaveOptionsRootSaveFolder.Location = New System.Drawing.Point(120, 43)
+        Me.txtSaveOptionsRootSaveFolder.Name = "txtSaveOptionsRootSaveFolder"
+        Me.txtSaveOptionsRootSaveFolder.Size = New System.Drawing.Size(346, 18)
+        Me.txtSaveOptionsRootSaveFolder.TabIndex = 16
+        Me.txtSaveOptionsRootSaveFolder.Tag = Nothing
+        Me.txtSaveOptionsRootSaveFolder.TextDetached = True
         '
         'C1SuperLabel5
         '
@@ -1426,14 +1426,14 @@ Partial Class frmEditRule
         CType(Me.cmdSingleFolder, System.ComponentModel.ISupportInitialize).EndInit()
         Me.C1DockingTabPage2.ResumeLayout(False)
         Me.C1DockingTabPage2.PerformLayout()
-        Me.frmAttachmentSettings.ResumeLayout(False)
-        Me.frmAttachmentSettings.PerformLayout()
+        Me.grpAttachmentSettings.ResumeLayout(False)
+        Me.grpAttachmentSettings.PerformLayout()
         CType(Me.txtSpecificAttachmentsExclusionList, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.frmEmailSettings.ResumeLayout(False)
+        Me.grpEmailSettings.ResumeLayout(False)
         Me.frameSaveOptions.ResumeLayout(False)
         Me.frameSaveOptions.PerformLayout()
-        CType(Me.C1Button1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.C1TextBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.cmdSaveOptionsRootSaveFolder, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txtSaveOptionsRootSaveFolder, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.cmdRenameOptions, System.ComponentModel.ISupportInitialize).EndInit()
         Me.C1DockingTabPage3.ResumeLayout(False)
         Me.grpActions.ResumeLayout(False)

@@ -286,7 +286,7 @@ ErrorHandler:
         '==================================================================================
 
         chkSaveOptionsAutomaticRenameWanted.Checked = m_rule.SaveOptionsAutomaticRenameWanted
-        C1TextBox1.Text = m_rule.SaveOptionsRootSaveFolder
+        txtSaveOptionsRootSaveFolder.Text = m_rule.SaveOptionsRootSaveFolder
 
         chkSaveOptionsAutomaticRenameWanted.Checked = m_rule.SaveOptionsAutomaticRenameWanted
         chkSaveOptionsMimicWanted.Checked = m_rule.SaveOptionsMimicWanted
@@ -673,7 +673,7 @@ ErrorHandler:
         form.ShowDialog()
         form.Dispose()
     End Sub
-    Private Sub C1Button1_Click(sender As Object, e As EventArgs) Handles C1Button1.Click
+    Private Sub cmdSaveOptionsRootSaveFolder_Click(sender As Object, e As EventArgs) Handles cmdSaveOptionsRootSaveFolder.Click
 
         ' Called before the picker opens, so OK is enabled even when the user cancels the choice.
         SetDirty()
@@ -692,7 +692,7 @@ ErrorHandler:
         ' An empty path means the picker was cancelled; the remembered folder is updated only for
         ' a real choice.
         If path <> "" Then
-            C1TextBox1.Text = path
+            txtSaveOptionsRootSaveFolder.Text = path
             SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "SaveMRUFolder", path)
         End If
 

@@ -11,7 +11,7 @@ Partial Class frmEditRule
     Friend WithEvents C1SuperLabel1 As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents chkSaveOptionsSaveAttachmentsWanted As System.Windows.Forms.CheckBox
     Friend WithEvents chkSaveOptionsSaveEmailsWanted As System.Windows.Forms.CheckBox
-    Friend WithEvents frmAttachmentSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents grpAttachmentSettings As System.Windows.Forms.GroupBox
     Friend WithEvents optReadWriteStatusDontChange As System.Windows.Forms.RadioButton
     Friend WithEvents Label2 As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents txtSpecificAttachmentsExclusionList As C1.Win.C1Input.C1TextBox
@@ -22,7 +22,7 @@ Partial Class frmEditRule
     Friend WithEvents chkSpecificAttachmentsRetainPaperclipWanted As System.Windows.Forms.CheckBox
     Friend WithEvents chkSpecificAttachmentsAddURLWanted As System.Windows.Forms.CheckBox
     Friend WithEvents chkSpecificAttachmentsRemoveAttachmentWanted As System.Windows.Forms.CheckBox
-    Friend WithEvents frmEmailSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents grpEmailSettings As System.Windows.Forms.GroupBox
     Friend WithEvents Label3 As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents cboSpecificEmailFormats1 As System.Windows.Forms.ComboBox
     Friend WithEvents lblEmailFormats1 As C1.Win.C1SuperTooltip.C1SuperLabel

@@ -34,7 +34,7 @@ Partial Public Class frmEditRule
         Dim msg As String
         Dim friendlyName As String
         Dim ndx As Integer
-        Dim uso As CExtendedMAPIProperties
+        Dim extendedProperties As CExtendedMAPIProperties
         Dim i As Integer
         Dim iLast As Integer
 
@@ -42,17 +42,17 @@ Partial Public Class frmEditRule
         ' i records the step reached, and PROC_ERR puts it in the message so an error shows how
         ' far the handler got.
         i = 2
-        uso = New CExtendedMAPIProperties()
+        extendedProperties = New CExtendedMAPIProperties()
         friendlyName = "Select the folder to monitor:"
 #Disable Warning BC42016
         ' The False argument is the only difference from cmdMultiFolder_Click.
         ' m_synchronizeFolderList is read back after the call, so when retval is True it holds the
         ' folders to show.
-        retval = uso.PickOutlookFolders(m_olApp,
-                                        False,
-                                        m_synchronizeFolderList, friendlyName, "")
+        retval = extendedProperties.PickOutlookFolders(m_olApp,
+                                                       False,
+                                                       m_synchronizeFolderList, friendlyName, "")
 #Enable Warning BC42016
-        uso = Nothing
+        extendedProperties = Nothing
 
         If retval = True Then
             i = 4
@@ -111,19 +111,19 @@ PROC_ERR:
         Dim msg As String
         Dim friendlyName As String
         Dim ndx As Integer
-        Dim uso As CExtendedMAPIProperties
+        Dim extendedProperties As CExtendedMAPIProperties
 
         On Error GoTo PROC_ERR
 
-        uso = New CExtendedMAPIProperties()
+        extendedProperties = New CExtendedMAPIProperties()
 
         friendlyName = "Select the folders to monitor:"
 #Disable Warning BC42016
-        retval = uso.PickOutlookFolders(m_olApp,
-                                        True,
+        retval = extendedProperties.PickOutlookFolders(m_olApp,
+                                                       True,
                         m_synchronizeFolderList, friendlyName, "")
 #Enable Warning BC42016
-        uso = Nothing
+        extendedProperties = Nothing
 
         If retval = True Then
             With lstFolderName
@@ -302,7 +302,7 @@ PROC_ERR:
         ' Environment variables are expanded before the check, and a trailing separator is added.
         ' For example, "C:\Saved" becomes "C:\Saved\", while "C:\Saved/" and "C:\Saved\" are kept
         ' as they are.
-        workStr = YSUtil_ExpandEnvironmentStrings(C1TextBox1.Text)
+        workStr = YSUtil_ExpandEnvironmentStrings(txtSaveOptionsRootSaveFolder.Text)
 
         strRight = VB.Right(workStr, 1)
         If strRight = "/" Or strRight = "\" Then
@@ -330,7 +330,7 @@ PROC_ERR:
         End If
 
         ' The normalised path is written back so the dialog shows exactly what was stored.
-        C1TextBox1.Text = tempStr
+        txtSaveOptionsRootSaveFolder.Text = tempStr
         m_rule.SaveOptionsRootSaveFolder = tempStr
 
         m_rule.SaveOptionsAutomaticRenameWanted = chkSaveOptionsAutomaticRenameWanted.Checked

@@ -5,8 +5,8 @@ Partial Public Class frmEditRule
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents C1Button1 As C1.Win.C1Input.C1Button
-    Friend WithEvents C1TextBox1 As C1.Win.C1Input.C1TextBox
+    Friend WithEvents cmdSaveOptionsRootSaveFolder As C1.Win.C1Input.C1Button
+    Friend WithEvents txtSaveOptionsRootSaveFolder As C1.Win.C1Input.C1TextBox
     Friend WithEvents C1SuperLabel5 As C1.Win.C1SuperTooltip.C1SuperLabel
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
     Friend WithEvents chkIncludeMailboxName As CheckBox

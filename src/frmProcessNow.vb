@@ -76,7 +76,7 @@ Bye:
 
     End Sub
 
-    Private Sub cmdMultiFolders_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMultiFolder.Click
+    Private Sub cmdMultiFolder_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMultiFolder.Click
 
         On Error GoTo Bye
 
@@ -336,7 +336,7 @@ Bye:
         Dim storeId As String
         Dim saved As Integer
         Dim rdoSession As Redemption.RDOSession
-        Dim m_mailBoxPrefix As String = String.Empty
+        Dim mailBoxPrefix As String = String.Empty
 
         On Error GoTo Bye
 
@@ -346,14 +346,14 @@ Bye:
 
         Dim includeMailboxNamePath As Boolean
         Dim fixMailboxNamePath As Boolean
-        ' maxLines is a stage marker, not a count. Each stage sets it before it runs, and the
-        ' error box reports the last value reached.
-        Dim maxLines As Integer = 2
+        ' Each stage sets lineNumber before it runs, and the error box reports the last value
+        ' reached.
+        Dim lineNumber As Integer = 2
 
         folderPath = ""
 
         If m_olApp Is Nothing Then
-            maxLines = 3
+            lineNumber = 3
             m_olApp = New Microsoft.Office.Interop.Outlook.ApplicationClass
         End If
 
@@ -389,7 +389,7 @@ Bye:
 
         totalCount = m_synchronizeFolderList.Count
 
-        maxLines = 24
+        lineNumber = 24
         If totalCount = 0 Then
             MsgBox(YSUtil_GetHelpForControl(m_langStrings, 276), , "Attachment Save Pro")
             cmdCancel.Enabled = False
@@ -398,7 +398,7 @@ Bye:
         End If
 
 
-        maxLines = 26
+        lineNumber = 26
         olNS = m_olApp.GetNamespace("MAPI")
 
         sFolders = m_synchronizeFolderList.GetEnumerator
@@ -411,7 +411,7 @@ Bye:
             folderId = folder.EntryId
             storeId = folder.StoreId
 
-            maxLines = 28
+            lineNumber = 28
             ' Errors are suppressed only around the folder lookup, so a folder that was moved or
             ' deleted is logged and skipped instead of ending the whole run.
             On Error Resume Next
@@ -438,18 +438,18 @@ Bye:
             ' The error handler is restored here, so failures in the item loop go back to Bye.
             On Error GoTo Bye
 
-            maxLines = 30
+            lineNumber = 30
 
             If Not olFolder Is Nothing Then
 
                 ' Get the folders now
                 If includeMailboxNamePath Then
 
-                    maxLines = 322
+                    lineNumber = 322
                     ' Here we actually get the folder path that leads up to this folder
                     folderPath = olFolder.FolderPath
 
-                    maxLines = 324
+                    lineNumber = 324
                     ' Remove slashes that are at the beginning of the folderPath
                     If folderPath <> "" Then
                         ' Remove the mailbox name from folder path, if it is there
@@ -460,10 +460,10 @@ Bye:
                             ' "\\Box\Inbox\Sub" (separator at 5) becomes "\Inbox\Sub".
                             If folderPath.StartsWith("\\") Then
                                 ' Remove the first directory level, since it is the mailbox name
-                                Dim firstColon As Integer = folderPath.IndexOf(System.IO.Path.DirectorySeparatorChar, 3)
+                                Dim separatorAfterMailbox As Integer = folderPath.IndexOf(System.IO.Path.DirectorySeparatorChar, 3)
 
-                                If firstColon <> -1 Then
-                                    folderPath = folderPath.Substring(firstColon)
+                                If separatorAfterMailbox <> -1 Then
+                                    folderPath = folderPath.Substring(separatorAfterMailbox)
 
                                 End If
                             End If
@@ -474,15 +474,15 @@ Bye:
                         folderPath = AttachmentSavePro.AttachmentSaveProShared.GlobalShared.MakeValidPath(folderPath, "-")
 
                         ' Add this to the original path
-                        folderPath = m_mailBoxPrefix & folderPath & "\"
+                        folderPath = mailBoxPrefix & folderPath & "\"
 
                     Else
-                        maxLines = 326
+                        lineNumber = 326
 
                         ' Use the original meta data
                         folderName = olFolder.Name
                         ' Add this to the original path
-                        folderPath = m_mailBoxPrefix & folderName & "\"
+                        folderPath = mailBoxPrefix & folderName & "\"
 
                     End If
 
@@ -506,27 +506,27 @@ Bye:
                     End If
 
                     ' Make sure this full path is valid
-                    maxLines = 328
+                    lineNumber = 328
                     AttachmentSavePro.AttachmentSaveProShared.GlobalShared.WriteToLog("ProcessNow", "Include Mailbox Name Path: " & folderPath)
                     YSUtil_MakeFullPath(folderPath)
 
                 Else
 
                     ' Use the original mailbox prefix
-                    folderPath = m_mailBoxPrefix
+                    folderPath = mailBoxPrefix
 
                 End If
 
-                maxLines = 34
+                lineNumber = 34
                 olItems = olFolder.Items
 
-                maxLines = 35
+                lineNumber = 35
                 ' The minimum is 1 and the maximum is at least 2, so the range stays valid for
                 ' empty and single-item folders. With 5 items, Value goes from 1 to 5 and never
                 ' passes Maximum.
                 ProgressBar1.Minimum = 1
 
-                maxLines = 36
+                lineNumber = 36
                 If olItems.Count > 1 Then
                     ProgressBar1.Maximum = olItems.Count
 
@@ -551,18 +551,18 @@ Bye:
                 AttachmentSavePro.AttachmentSaveProShared.GlobalShared.WriteToLog("ProcessNow", "Folder Name: " & olFolder.Name)
                 AttachmentSavePro.AttachmentSaveProShared.GlobalShared.WriteToLog("ProcessNow", "Processing Sent Items: " & isSentItems)
 
-                maxLines = 37
+                lineNumber = 37
                 ' Items are walked from last to first with GetLast and GetPrevious. An empty
                 ' folder returns Nothing at once and the loop body never runs.
                 olItem = olItems.GetLast
 
-                maxLines = 38
+                lineNumber = 38
                 Do While Not olItem Is Nothing
 
-                    maxLines = 39
+                    lineNumber = 39
                     ProgressBar1.Value = saved
 
-                    maxLines = 40
+                    lineNumber = 40
 
                     Dim olItemTypeName As String = OutlookTypeName(olItem)
 
@@ -587,10 +587,10 @@ Bye:
                     YSUtil_DestroyComObject(olItem)
                     olItem = Nothing
 
-                    maxLines = 42
+                    lineNumber = 42
                     olItem = olItems.GetPrevious
 
-                    maxLines = 44
+                    lineNumber = 44
                     saved += 1
 
                     ' Cancel takes effect only after the current item finishes. Exit While leaves
@@ -602,7 +602,7 @@ Bye:
 
                 Loop
 
-                maxLines = 46
+                lineNumber = 46
                 olItems = Nothing
                 olFolder = Nothing
 
@@ -638,7 +638,7 @@ Bye:
         ' Change to ready
         If Not m_engine Is Nothing Then m_engine.YSSendMessageToModule("EngineQueue", "AttachmentSavePro; Status:Ready")
 
-        YSUtil_MsgBox("Error occurred.  LastLineNumber: " & maxLines & ";  Reason: " & Err.Description, , "ProcessNow")
+        YSUtil_MsgBox("Error occurred.  LastLineNumber: " & lineNumber & ";  Reason: " & Err.Description, , "ProcessNow")
 
         cmdCancel.Enabled = False
 

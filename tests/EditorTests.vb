@@ -60,7 +60,7 @@ Public Class EditorTests
         editor.txtFilterAttachmentSize.Text = "100"
         SaveSetting(ElnetoShared.CYSUtil.YSUtil_GetAppTitle(), "AttachmentSavePro", "SaveMRUFolder", saveFolder)
         Using New DialogAnswerer("OK")
-            CallPrivate(editor, "C1Button1_Click", editor, EventArgs.Empty)
+            CallPrivate(editor, "cmdSaveOptionsRootSaveFolder_Click", editor, EventArgs.Empty)
         End Using
         editor.chkSaveOptionsAutomaticRenameWanted.Checked = True
         editor.cboSpecificEmailFormats1.SelectedIndex = 0

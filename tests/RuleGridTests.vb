@@ -113,7 +113,7 @@ Public Class RuleGridTests
     <Test>
     Public Sub Job6_TheSaveAttachmentsButtonsRuleIsEditedAndSaved()
         Using New DialogAnswerer(InEditor(Sub(e) e.txtSpecificAttachmentsExclusionList.Text = "*.png", "OK"))
-            CallPrivate(m_page, "cmdEditToolbarButtonSaveAsPDF_Click", m_page, EventArgs.Empty)
+            CallPrivate(m_page, "cmdEditToolbarButtonSaveAttachments_Click", m_page, EventArgs.Empty)
         End Using
         Assert.That(StoredRules().Find(0).SaveOptionsExclusionList, [Is].EqualTo("*.png"))
     End Sub
@@ -121,7 +121,7 @@ Public Class RuleGridTests
     <Test>
     Public Sub Job7_TheSaveEmailsButtonsRuleIsLeftAloneOnCancel()
         Using New DialogAnswerer(InEditor(Sub(e) e.cboSpecificEmailFormats1.SelectedIndex = 0, "Cancel"), "No")
-            CallPrivate(m_page, "cmdEditToolbarButtonSaveAsPDFPortfolio_Click", m_page, EventArgs.Empty)
+            CallPrivate(m_page, "cmdEditToolbarButtonSaveEmails_Click", m_page, EventArgs.Empty)
         End Using
         Dim rule As CRule = StoredRules().Find(1)
         Assert.That(rule.Tag, [Is].EqualTo("Save Emails (toolbar button)"))
