@@ -52,7 +52,7 @@ Imports AttachmentSavePro.AttachmentSaveProShared
         End If
         Return
 DoError:
-        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, CType(0, MsgBoxStyle), "AttachmentSavePro.SetDirty")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxStyle.OkOnly, "AttachmentSavePro.SetDirty")
     End Sub
 
     Private Sub chkPromptBeforeFolderSaveWanted_CheckedChanged(sender As Object, e As EventArgs) Handles chkPromptBeforeFolderSaveWanted.CheckedChanged
@@ -144,7 +144,7 @@ DoError:
         m_isDirty = False
         Exit Sub
 DoError:
-        YSUtil_MsgBox("Error occurred. Reason: " & Err.Description, CType(0, MsgBoxStyle), "AttachmentSavePro.Apply")
+        YSUtil_MsgBox("Error occurred. Reason: " & Err.Description, MsgBoxStyle.OkOnly, "AttachmentSavePro.Apply")
     End Sub
 
     '--------------------------------------------------------------------
@@ -165,7 +165,7 @@ DoError:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Exit Sub
 DoError:
-        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description & "  LastLineNumber: " & CStr(iStep), CType(0, MsgBoxStyle), "AttachmentSavePro.LoadValues")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description & "  LastLineNumber: " & CStr(iStep), MsgBoxStyle.OkOnly, "AttachmentSavePro.LoadValues")
     End Sub
 
     Public Function SendPropMessage(ByRef theMessage As String, ByRef theData As String) As String Implements ElnetoInterfaceEngine.IModulePropAPI.SendPropMessage
@@ -268,7 +268,7 @@ DoError:
 
         Return
 DoError:
-        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, CType(0, MsgBoxStyle), "AttachmentSaveProProp.EditButtonRule")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxStyle.OkOnly, "AttachmentSaveProProp.EditButtonRule")
     End Sub
 
     Private Sub cmdShowRules_Click(sender As Object, e As EventArgs) Handles cmdShowRules.Click
@@ -348,7 +348,7 @@ DoError:
 
 DoError:
         SaveAsXML = ""
-        MsgBox("Error occurred.  Reason: " & Err.Description, CType(0, MsgBoxStyle), "AttachmentSaveProProp.SaveAsXML")
+        MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxStyle.OkOnly, "AttachmentSaveProProp.SaveAsXML")
     End Function
 
     Private Sub cmdRestore_Click(sender As Object, e As EventArgs) Handles cmdRestore.Click
@@ -368,9 +368,9 @@ DoError:
                 ' resave the individual rules since if we changed any property setter
                 ' in the class the individual rule save operation could break
                 If rules.Save("") = False Then
-                    MsgBox("Could not save the rules.", CType(0, MsgBoxStyle), "Attachment Save Pro")
+                    MsgBox("Could not save the rules.", MsgBoxStyle.OkOnly, "Attachment Save Pro")
                 Else
-                    MsgBox("Successfully restored " & CStr(rules.Count()) & " rules.", CType(0, MsgBoxStyle), "Attachment Save Pro")
+                    MsgBox("Successfully restored " & CStr(rules.Count()) & " rules.", MsgBoxStyle.OkOnly, "Attachment Save Pro")
                 End If
             Else
                 MsgBox("Warning: Could not restore the rules. Please try with a different file.", MsgBoxStyle.OkOnly, "Attachment Save Pro")
@@ -420,7 +420,7 @@ DoError:
 
 DoError:
         LoadFromXML = ""
-        MsgBox("Error occurred.  Reason: " & Err.Description, CType(0, MsgBoxStyle), "XQZ.LoadFromXML")
+        MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxStyle.OkOnly, "XQZ.LoadFromXML")
     End Function
 
 
@@ -437,7 +437,7 @@ DoError:
         processForm.Dispose()
         Return
 DoError:
-        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, 0, "AttachmentSaveProProp.cmdProcessNow.Click")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxStyle.OkOnly, "AttachmentSaveProProp.cmdProcessNow.Click")
     End Sub
 
     ''' <summary>

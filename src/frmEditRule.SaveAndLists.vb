@@ -157,7 +157,6 @@ PROC_ERR:
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOk.Click
-        Dim filterMatchTypeAllWanted As String
         Dim i As Integer
         Dim tempStr As String
         Dim workStr As String
@@ -269,14 +268,7 @@ PROC_ERR:
         m_rule.DateCreated = txtDateCreated.Text
         m_rule.DateModified = Now
 
-        If optFilterAllEmails.Checked = True Then
-            ' "1" means every email is processed, and "0" means only those matching the
-            ' conditions.
-            filterMatchTypeAllWanted = "1"
-        Else
-            filterMatchTypeAllWanted = "0"
-        End If
-        m_rule.ConditionTypeAllWanted = filterMatchTypeAllWanted
+        m_rule.ConditionTypeAllWanted = optFilterAllEmails.Checked
 
         m_rule.ConditionTypeSubjectWanted = chkFilterSubject.Checked
         m_rule.ConditionSubjectValue = txtFilterSubject.Text
@@ -349,15 +341,13 @@ PROC_ERR:
         m_rule.SaveOptionsLinkLocation = cboSpecificAttachmentsLinkLocation.Text
         m_rule.SaveOptionsRetainPaperclipWanted = chkSpecificAttachmentsRetainPaperclipWanted.Checked
         m_rule.SaveOptionsExclusionList = txtSpecificAttachmentsExclusionList.Text
-        ' Stored codes: 0 means don't change, 1 means read-only, and 2 means the remaining option.
         If optReadWriteStatusDontChange.Checked Then
-            tempStr = "0"
+            m_rule.SaveOptionsReadWriteStatus = CRule.ReadWriteStatus.DONT_CHANGE
         ElseIf optReadWriteStatusReadOnly.Checked Then
-            tempStr = "1"
+            m_rule.SaveOptionsReadWriteStatus = CRule.ReadWriteStatus.READ_ONLY
         Else
-            tempStr = "2"
+            m_rule.SaveOptionsReadWriteStatus = CRule.ReadWriteStatus.READ_WRITE
         End If
-        m_rule.SaveOptionsReadWriteStatus = CInt(tempStr)
 
         m_rule.ActionsCategorySuccessfulWanted = chkActionsCategorySuccessfulWanted.Checked
         m_rule.ActionsCategoriesSuccessful = cboActionsCategoriesSuccessful.Text
@@ -380,13 +370,11 @@ PROC_ERR:
                 m_rule.ActionsExecuteBuiltInFolder = txtActionsExecuteBuiltInFolder.Text
             End If
         End If
-        ' Stored codes: 0 means mark as read, and 1 means the other post-processing option.
         If optActionsPostProcessMarkAsRead.Checked = True Then
-            tempStr = "0"
+            m_rule.ActionsPostProcessEmail = CRule.ReadStatus.LEAVE_MARK_AS_READ_ALONE
         Else
-            tempStr = "1"
+            m_rule.ActionsPostProcessEmail = CRule.ReadStatus.KEEP_UNREAD
         End If
-        m_rule.ActionsPostProcessEmail = CInt(tempStr)
 
         ' Save the folder list
         m_rule.MonitoredFolderList = Nothing

@@ -17,8 +17,8 @@ Imports AttachmentSavePro.AttachmentSaveProShared.XMLUtils
 
 Public Class frmGridRules
     ''' <summary>
-    ''' Column order is fixed. Rule Id must stay in column 0, because Copy Add, Edit and Delete read
-    ''' the id from column 0 of the selected row.
+    ''' Column order is fixed. Copy Add, Edit and Delete read the id from the m_colRuleId column of
+    ''' the selected row.
     ''' </summary>
     Private Const m_colRuleId As Integer = 0
     Private Const m_colEnabled As Integer = 1
@@ -278,9 +278,9 @@ ErrorHandler: '
                 grdRules(row, m_colEnabled) = rule.Enabled
                 grdRules(row, m_colTag) = rule.Tag
                 grdRules(row, m_colDateCreated) = rule.DateCreated
-                ' This is Date.MinValue, the value of a Date that was never set, so it means the
-                ' rule has not run yet.
-                If rule.DateLastUsed = CDate("1/1/0001 12:00:00 AM") Then
+                ' Date.MinValue is the value of a Date that was never set, so it means the rule has
+                ' not run yet.
+                If rule.DateLastUsed = Date.MinValue Then
                     grdRules(row, m_colDateLastUsed) = "Never"
                 Else
                     grdRules(row, m_colDateLastUsed) = rule.DateLastUsed
@@ -426,7 +426,7 @@ ErrorHandler: '
                 ruleRow = selectedRows.Item(i)
                 ' Column 0 holds the displayed id, which is RuleId + 1, hence the subtraction on
                 ' Find.
-                ruleId = ruleRow.Item(0)
+                ruleId = ruleRow.Item(m_colRuleId)
                 '  Find that rule and make it selected
                 m_copyAddRule = m_rules.Find(ruleId - 1)
                 '  Simulate clicking the add button
@@ -465,7 +465,7 @@ ErrorHandler: '
 
         ' RowSel is the selected row, and column 0 holds the displayed id. Row 1 is the first
         ' rule.
-        ruleId = grdRules(grdRules.RowSel, 0)
+        ruleId = grdRules(grdRules.RowSel, m_colRuleId)
 
         '  Compute which row to scroll to (at one point, the GridContainer gets focus, so the highlight isn't visible to the user). 
         m_scrollToRow = grdRules.RowSel
@@ -640,7 +640,7 @@ errHandler:
         ' visible at the top.
         If m_scrollToRow > m_colFirst + 2 Then
             lineNumber += 2
-            grdRules.ShowCell(m_scrollToRow, 0)
+            grdRules.ShowCell(m_scrollToRow, m_colFirst)
         End If
 
         Exit Sub
@@ -673,7 +673,7 @@ ErrorHandler: '
                 For rowSelected = selectedRows.Count - 1 To 0 Step -1
 
                     ruleRow = selectedRows.Item(rowSelected)
-                    tempRuleId = ruleRow.Item(0)
+                    tempRuleId = ruleRow.Item(m_colRuleId)
 
                     lineNumber = 14
 
@@ -743,7 +743,7 @@ ErrorHandler: '
                 '  This routine edits  the currently selected rule 
 
                 ruleRow = selectedRows.Item(i)
-                ruleId = ruleRow.Item(0)
+                ruleId = ruleRow.Item(m_colRuleId)
                 '  Find that rule and make it selected
                 m_copyAddRule = m_rules.Find(ruleId - 1)
                 '  Simulate clicking the add button

@@ -278,8 +278,8 @@ Bye:
     Private Sub frmProcessNow_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        ' Esc (27) closes the form. A KeyAscii of 0 marks the key as handled.
-        If KeyAscii = 27 Then Close()
+        ' Esc closes the form. A KeyAscii of 0 marks the key as handled.
+        If KeyAscii = Keys.Escape Then Close()
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
