@@ -207,7 +207,6 @@ DoError:
         Dim i As Integer
         Dim ruleIsNew As Boolean
         Dim ruleOK As Boolean
-        Dim engine As ElnetoInterfaceEngine.IEngineAPI
         Dim EditRuleForm As frmEditRule
         Dim dr As System.Windows.Forms.DialogResult
         Dim iStep As Integer = 2
@@ -246,9 +245,8 @@ DoError:
             GlobalShared.WriteToLog("EditButtonRule", "Rule: " & rule.Tag & "; IsNew: " & CStr(ruleIsNew))
 
             EditRuleForm = New frmEditRule
-            engine = (m_host.engine)
             EditRuleForm.LangStrings = m_langStrings
-            EditRuleForm.Engine = engine
+            EditRuleForm.Engine = m_host.Engine
             EditRuleForm.Rule = rule
             EditRuleForm.RuleIsNew = ruleIsNew
             dr = EditRuleForm.ShowDialog()
@@ -284,8 +282,6 @@ DoError:
     Private Sub cmdBackup_Click(sender As Object, e As EventArgs) Handles cmdBackup.Click
         On Error GoTo DoError
 
-        Dim newPath As String
-
         Dim savePath As String
         ' The yyyy-MM-dd stamp makes backup file names sort by date.
         savePath = SaveAsXML(YSUtil_GetAppDataFolder(False) & "AttachmentSavePro - Backup - " & DateTime.Today.ToString("yyyy-MM-dd") & ".xml")
@@ -307,8 +303,7 @@ DoError:
         End If
         Return
 DoError:
-        newPath = "Error occurred.  Reason: " & Err.Description
-        YSUtil_MsgBox(newPath, MsgBoxResult.Ok, "AttachmentSaveProProp.cmdBackup")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, "AttachmentSaveProProp.cmdBackup")
     End Sub
 
     Function SaveAsXML(ByRef savePath As String) As String
@@ -354,8 +349,6 @@ DoError:
     Private Sub cmdRestore_Click(sender As Object, e As EventArgs) Handles cmdRestore.Click
         On Error GoTo DoError
 
-        Dim newPath As String
-
         Dim savePath As String
         savePath = LoadFromXML(YSUtil_GetAppDataFolder(False) & "AttachmentSaveProRules.xml")
 
@@ -379,8 +372,7 @@ DoError:
 
         Return
 DoError:
-        newPath = "Error occurred.  Reason: " & Err.Description
-        YSUtil_MsgBox(newPath, MsgBoxResult.Ok, "XQZ.RibbonButtonRestore")
+        YSUtil_MsgBox("Error occurred.  Reason: " & Err.Description, MsgBoxResult.Ok, "XQZ.RibbonButtonRestore")
     End Sub
 
     Function LoadFromXML(ByVal suggestedPath As String) As String
@@ -447,14 +439,12 @@ DoError:
 
         Apply()
 
-        Dim outlookApp As Outlook.Application = m_host.OutlookApplication
         Dim fixForm As New frmFixNow
-        fixForm.OutlookApplication = outlookApp
+        fixForm.OutlookApplication = m_host.OutlookApplication
         fixForm.Engine = m_host.Engine
 
         fixForm.ShowDialog()
         fixForm.Dispose()
-        outlookApp = Nothing
     End Sub
 
     ''' <summary>
@@ -474,7 +464,7 @@ DoError:
         Apply()
         Dim undoForm As New frmUndo
         undoForm.OutlookApplication = m_host.OutlookApplication
-        undoForm.Engine = (m_host.engine)
+        undoForm.Engine = m_host.Engine
         undoForm.ShowDialog()
         undoForm.Dispose()
     End Sub

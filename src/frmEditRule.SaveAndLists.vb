@@ -29,14 +29,10 @@ Partial Public Class frmEditRule
         Dim selectedFolderStoreId As String
         Dim synchronizeFolder As AttachmentSavePro.AttachmentSaveProShared.COutlookFolder
         Dim mapiDispFolder As Microsoft.Office.Interop.Outlook.MAPIFolder
-        Dim byPassWarningPrompt As Boolean
-        Dim indexWhereFound As Integer
         Dim msg As String
         Dim friendlyName As String
-        Dim ndx As Integer
         Dim extendedProperties As CExtendedMAPIProperties
         Dim i As Integer
-        Dim iLast As Integer
 
         On Error GoTo PROC_ERR
         ' i records the step reached, and PROC_ERR puts it in the message so an error shows how
@@ -107,10 +103,8 @@ PROC_ERR:
         Dim selectedFolderStoreId As String
         Dim folder As AttachmentSavePro.AttachmentSaveProShared.COutlookFolder
         Dim mapiDispFolder As Microsoft.Office.Interop.Outlook.MAPIFolder
-        Dim indexWhereFound As Integer
         Dim msg As String
         Dim friendlyName As String
-        Dim ndx As Integer
         Dim extendedProperties As CExtendedMAPIProperties
 
         On Error GoTo PROC_ERR
@@ -161,7 +155,6 @@ PROC_ERR:
         Dim tempStr As String
         Dim workStr As String
         Dim strRight As String
-        Dim w As Integer
         Dim msg As String
         Dim response As MsgBoxResult
 

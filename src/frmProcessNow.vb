@@ -56,17 +56,15 @@ Partial Friend Class frmProcessNow
 
         On Error GoTo Bye
 
-        Dim olApp As Microsoft.Office.Interop.Outlook.Application = m_olApp
         Dim extendedProperties As New ElnetoShared.CExtendedMAPIProperties
 
         ' The list box is refreshed only when the picker returns True.
-        If extendedProperties.PickOutlookFolders(olApp, False, m_synchronizeFolderList, YSUtil_GetHelpForControl(m_langStrings, 184), "") Then
+        If extendedProperties.PickOutlookFolders(m_olApp, False, m_synchronizeFolderList, YSUtil_GetHelpForControl(m_langStrings, 184), "") Then
             LoadIt()
 
         End If
 
         extendedProperties = Nothing
-        olApp = Nothing
 
         Exit Sub
 
@@ -80,17 +78,15 @@ Bye:
 
         On Error GoTo Bye
 
-        Dim olApp As Microsoft.Office.Interop.Outlook.Application = m_olApp
         Dim extendedProperties As New ElnetoShared.CExtendedMAPIProperties
 
         ' Same as the single-folder picker, except that True allows several folders to be picked.
-        If extendedProperties.PickOutlookFolders(olApp, True, m_synchronizeFolderList, YSUtil_GetHelpForControl(m_langStrings, 184), "") Then
+        If extendedProperties.PickOutlookFolders(m_olApp, True, m_synchronizeFolderList, YSUtil_GetHelpForControl(m_langStrings, 184), "") Then
             LoadIt()
 
         End If
 
         extendedProperties = Nothing
-        olApp = Nothing
 
         Exit Sub
 
@@ -655,7 +651,6 @@ Bye:
         Dim index As Integer
         Dim found As Boolean
         Dim isNew As Boolean
-        Dim ruleEngine As IEngineAPI
         Dim editForm As frmEditRule
         Dim result As System.Windows.Forms.DialogResult
 
@@ -694,9 +689,8 @@ Bye:
             AttachmentSavePro.AttachmentSaveProShared.GlobalShared.WriteToLog("EditButtonRule", "Rule: " & rule.Tag & "; IsNew: " & isNew)
 
             editForm = New frmEditRule
-            ruleEngine = Engine
             editForm.LangStrings = m_langStrings
-            editForm.Engine = ruleEngine
+            editForm.Engine = Engine
             editForm.Rule = rule
             editForm.RuleIsNew = isNew
 
