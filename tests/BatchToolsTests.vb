@@ -5,7 +5,7 @@ Imports AttachmentSavePro.AttachmentSaveProShared
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
-''' The batch tools (jobs 11 and 12, and the hidden Fix Now): each form run over the sample
+''' The batch tools (Update Now, Undo Now and the hidden Fix Now): each form run over the sample
 ''' mailbox's Inbox through its own RunTool, and the link rules each form applies to a body.
 ''' </summary>
 <TestFixture>
@@ -69,7 +69,7 @@ Public Class BatchToolsTests
     End Function
 
     <Test>
-    Public Sub Job11_UpdateNowMovesTheLinksIntoTheOldFolderToTheNewOne()
+    Public Sub UpdateNowMovesTheLinksIntoTheOldFolderToTheNewOne()
         Dim oldFolder As String = Folder("old")
         Dim newFolder As String = Folder("new")
         Dim elsewhere As String = Path.Combine(Folder("elsewhere"), "b.pdf")
@@ -89,7 +89,7 @@ Public Class BatchToolsTests
     End Sub
 
     <Test>
-    Public Sub Job12_UndoNowAttachesTheFilesAgainAndTakesTheirLinksOut()
+    Public Sub UndoNowAttachesTheFilesAgainAndTakesTheirLinksOut()
         Dim saved As String = MakeFile(Folder("saved"), "report.pdf")
         Dim gone As String = Path.Combine(Folder("saved"), "gone.pdf")
         Dim entryId As String = MakeProcessedMail(saved, gone)

@@ -2,7 +2,7 @@ Imports NUnit.Framework
 Imports AttachmentSaveProProp
 Imports AttachmentSavePro.AttachmentSaveProShared
 
-''' <summary>Job 5: the rule editor loads a rule into its tabs, and OK saves it or refuses.</summary>
+''' <summary>The rule editor loads a rule into its tabs, and OK saves it or refuses.</summary>
 <TestFixture>
 Public Class EditorTests
     Inherits HostFixture
@@ -38,7 +38,7 @@ Public Class EditorTests
     End Function
 
     <Test>
-    Public Sub Job5_ARuleMadeInTheEditorComesBackTheSame()
+    Public Sub ARuleMadeInTheEditorComesBackTheSame()
         Dim rule As New CRule With {.RuleId = 4, .Tag = "Rule 4", .Enabled = True, .ConditionTypeAllWanted = True}
         Dim saveFolder As String = IO.Path.Combine(m_home, "Saved") & IO.Path.DirectorySeparatorChar
         IO.Directory.CreateDirectory(saveFolder)

@@ -16,7 +16,7 @@ Public Class PageTests
     End Sub
 
     <Test>
-    Public Sub Job1_PageOpensWithItsThreeTabsAndTheStoredOptionsClean()
+    Public Sub PageOpensWithItsThreeTabsAndTheStoredOptionsClean()
         SaveSetting(YSUtil_GetAppTitle(), "AttachmentSavePro", "ExceptionSuppressWarningsWanted", "True")
         Dim page As UC1 = m_host.ShowPage(m_window)
 
@@ -29,7 +29,7 @@ Public Class PageTests
     End Sub
 
     <Test>
-    Public Sub Job2_AChangeIsDirtyAndTellsTheHost_ApplySaves_LoadValuesReadsBack()
+    Public Sub AChangeIsDirtyAndTellsTheHost_ApplySaves_LoadValuesReadsBack()
         Dim page As UC1 = m_host.ShowPage(m_window)
 
         page.chkPromptBeforeFolderSaveWanted.Checked = True
@@ -52,7 +52,7 @@ Public Class PageTests
     End Sub
 
     <Test>
-    Public Sub Job3_EnabledAndHostMessages()
+    Public Sub EnabledAndHostMessages()
         Dim page As UC1 = m_host.ShowPage(m_window)
         Dim api As ElnetoInterfaceEngine.IModulePropAPI = page
 

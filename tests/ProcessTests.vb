@@ -6,7 +6,7 @@ Imports AttachmentSavePro.AttachmentSaveProShared
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
-''' Process Now (job 10) run through frmProcessNow, then the rule's matching (CRule.IsAMatch) and
+''' Process Now run through frmProcessNow, then the rule's matching (CRule.IsAMatch) and
 ''' its save options and actions (CRule.SaveEmailAndAttachments through a CSaveItem) on the
 ''' sample mailbox.
 ''' </summary>
@@ -64,7 +64,7 @@ Public Class ProcessTests
     End Function
 
     <Test>
-    Public Sub Job10_ProcessNowSavesTheInboxAttachmentsAndStampsTheRule()
+    Public Sub ProcessNowSavesTheInboxAttachmentsAndStampsTheRule()
         Dim rules As New CRules
         ' As the rule editor stores it: with a "\" appended (MONO_IOMAP=all lets it stand).
         rules.LoadButtonRule(CRules.ProcessNowButtonTag).SaveOptionsRootSaveFolder = m_out & "\"

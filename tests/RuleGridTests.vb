@@ -4,7 +4,7 @@ Imports AttachmentSavePro.AttachmentSaveProShared
 Imports C1.Win.C1FlexGrid
 
 ''' <summary>
-''' Jobs 4 and 6 to 9, through the page's own buttons: the rule grid, the toolbar buttons' rules,
+''' Through the page's own buttons: the rule grid, the toolbar buttons' rules,
 ''' and backup/restore of the rules file.
 ''' </summary>
 <TestFixture>
@@ -53,7 +53,7 @@ Public Class RuleGridTests
     End Function
 
     <Test>
-    Public Sub Job4_TheGridListsAddsAndEditsRules()
+    Public Sub TheGridListsAddsAndEditsRules()
         Dim grid As frmGridRules = OpenGrid()
         Assert.That(Tags(grid), [Is].EqualTo({"Save Attachments (toolbar button)", "Save Emails (toolbar button)", "Process Now (options button)"}))
         Assert.That(grid.grdRules(1, 4), [Is].EqualTo("Never"))
@@ -82,7 +82,7 @@ Public Class RuleGridTests
     End Sub
 
     <Test>
-    Public Sub Job4_DeleteKeepsToolbarRules_CancelPutsTheStoreBack_WidthsAreKept()
+    Public Sub DeleteKeepsToolbarRules_CancelPutsTheStoreBack_WidthsAreKept()
         Dim rules As CRules = StoredRules()
         rules.Add(New CRule With {.RuleId = 4, .Tag = "Rule 4", .Enabled = True})
         rules.Save("")
@@ -111,7 +111,7 @@ Public Class RuleGridTests
     End Function
 
     <Test>
-    Public Sub Job6_TheSaveAttachmentsButtonsRuleIsEditedAndSaved()
+    Public Sub TheSaveAttachmentsButtonsRuleIsEditedAndSaved()
         Using New DialogAnswerer(InEditor(Sub(e) e.txtSpecificAttachmentsExclusionList.Text = "*.png", "OK"))
             CallPrivate(m_page, "cmdEditToolbarButtonSaveAttachments_Click", m_page, EventArgs.Empty)
         End Using
@@ -119,7 +119,7 @@ Public Class RuleGridTests
     End Sub
 
     <Test>
-    Public Sub Job7_TheSaveEmailsButtonsRuleIsLeftAloneOnCancel()
+    Public Sub TheSaveEmailsButtonsRuleIsLeftAloneOnCancel()
         Using New DialogAnswerer(InEditor(Sub(e) e.cboSpecificEmailFormats1.SelectedIndex = 0, "Cancel"), "No")
             CallPrivate(m_page, "cmdEditToolbarButtonSaveEmails_Click", m_page, EventArgs.Empty)
         End Using
@@ -129,7 +129,7 @@ Public Class RuleGridTests
     End Sub
 
     <Test>
-    Public Sub Job8And9_BackupThenRestore()
+    Public Sub BackupThenRestore()
         Dim backup As String = IO.Path.Combine(m_home, "backup.xml")
         StoredRules()
         Using New DialogAnswerer(DialogAnswerer.FileName(backup))
